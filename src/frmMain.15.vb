@@ -133,7 +133,7 @@ err_LoginTOTraces:
             Application.DoEvents()
         End While
 
-        Dim aDoc As HTMLDocument = New HTMLDocumentClass()
+        Dim aDoc As mshtml.HTMLDocument = New HTMLDocumentClass()
         aDoc = WebBrowser1.Document
         Dim aCollection As IHTMLElementCollection = aDoc.getElementsByName("pannumber")
 
@@ -210,7 +210,7 @@ err_LoginTOTraces:
     Public Function VerifyPANByChrome(ByVal strPAN As String, ByVal strRForm As String, ByRef PANStatus As String)
         On Error Resume Next
         Me.Cursor = Cursors.WaitCursor
-        Dim aDoc As HTMLDocument = New HTMLDocumentClass()
+        Dim aDoc As mshtml.HTMLDocument = New HTMLDocumentClass()
         Dim strLoginID As String
         Dim strPassword As String
 
@@ -361,7 +361,7 @@ err_LoginTOTraces:
 
     Private Sub lnkClientLogin_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkClientLogin.LinkClicked
         On Error Resume Next
-        System.Diagnostics.Process.Start("chrome.exe", "https://crm.vendor.example/CRM/Account/Login?username=" & RestSharp.Extensions.MonoHttp.HttpUtility.UrlEncode(LicenseUserId) & "&UserPassword=" & RestSharp.Extensions.MonoHttp.HttpUtility.UrlEncode(LicensePWD) & "&Returnurl=https://products.vendor.example/user/renewalrequest")
+        System.Diagnostics.Process.Start("chrome.exe", "https://crm.vendor.example/CRM/Account/Login?username=" & System.Web.HttpUtility.UrlEncode(LicenseUserId) & "&UserPassword=" & System.Web.HttpUtility.UrlEncode(LicensePWD) & "&Returnurl=https://products.vendor.example/user/renewalrequest")
     End Sub
 
     Private Sub lnkUpdateChromeDriver_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkUpdateChromeDriver.LinkClicked

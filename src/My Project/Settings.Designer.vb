@@ -1,0 +1,28 @@
+Namespace My
+    Partial Friend NotInheritable Class MySettings
+        Inherits Global.System.Configuration.ApplicationSettingsBase
+
+        Public Shared ReadOnly Property [Default] As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://incometaxindiaefiling.gov.in/ditws/ITRVStatus/v_1_0"),
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)>
+        Public ReadOnly Property VelteNo_in_gov_incometaxindiaefiling_itrvstatusService() As String
+            Get
+                Return CType(Me("VelteNo_in_gov_incometaxindiaefiling_itrvstatusService"), String)
+            End Get
+        End Property
+    End Class
+End Namespace
+
+Namespace My
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+    Friend Module MySettingsProperty
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
+        Friend ReadOnly Property Settings() As Global.VelteNo.My.MySettings
+            Get
+                Return Global.VelteNo.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
