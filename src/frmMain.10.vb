@@ -73,7 +73,7 @@ L1:
 
         Try
             Dim client As New WebClient
-            Dim updpath As String = "https://products.vendor.example/api/productversion?productname=TaxPro%20TDS%20Default%20Notifier&type=AutoUpdate"
+            Dim updpath As String = My.Settings.ProductVersionUrl
             Dim bytes = client.OpenRead(updpath)
             Dim reader As New StreamReader(bytes)
             Dim obj As APIResp = JsonConvert.DeserializeObject(Of APIResp)(reader.ReadToEnd())

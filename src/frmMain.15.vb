@@ -373,10 +373,10 @@ err_LoginTOTraces:
             My.Computer.FileSystem.RenameFile(Application.StartupPath & "\chromedriver.exe", "chromedriverOld.exe")
 
             Dim WebClient As New WebClient
-            WebClient.DownloadFile("https://products.vendor.example/Temp/chromedriver.exe", Application.StartupPath & "\chromedriver.exe")
+            WebClient.DownloadFile(My.Settings.ChromeDriverUrl, Application.StartupPath & "\chromedriver.exe")
         Else
             Dim WebClient As New WebClient
-            WebClient.DownloadFile("https://products.vendor.example/Temp/chromedriver.exe", Application.StartupPath & "\chromedriver.exe")
+            WebClient.DownloadFile(My.Settings.ChromeDriverUrl, Application.StartupPath & "\chromedriver.exe")
         End If
         Me.Cursor = Cursors.Default
         MessageBox.Show("Chrome Driver Update Successfully.")

@@ -26,3 +26,24 @@ Namespace My
         End Property
     End Module
 End Namespace
+
+' The vendor site's addresses: the product-version API (CheckUpdate) and the chromedriver download.
+Namespace My
+    Partial Friend NotInheritable Class MySettings
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("https://products.vendor.example/api/productversion?productname=TaxPro%20TDS%20Default%20Notifier&type=AutoUpdate")>
+        Public ReadOnly Property ProductVersionUrl() As String
+            Get
+                Return CType(Me("ProductVersionUrl"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("https://products.vendor.example/Temp/chromedriver.exe")>
+        Public ReadOnly Property ChromeDriverUrl() As String
+            Get
+                Return CType(Me("ChromeDriverUrl"), String)
+            End Get
+        End Property
+    End Class
+End Namespace
