@@ -9,7 +9,7 @@ Imports System.Threading
 ''' </summary>
 Public Module ProgramHarness
     Private uiThread As Thread
-    Public ReadOnly Property StartupPath As String = IO.Path.GetDirectoryName(GetType(VelteNo.frmMain).Assembly.Location)
+    Public ReadOnly Property StartupPath As String = Application.StartupPath
     ' The licence status that the registration dialog showed at the start.
     Public Property StatusShownAtStart As String
 
