@@ -49,8 +49,8 @@ Partial Public Class frmMain
             ' follows it one per line.
             InvalidPANList = New List(Of String)
             InvalidPANList.Add("PAN")
-            ' The counter is only compared here; a demo licence stops once it has reached exactly
-            ' 5.
+            ' Each generated list counts once (below, beside UpdateCounter); a demo licence stops
+            ' once it has reached exactly 5.
             If LicenseType = License_Type.DEMO_ACTIVE AndAlso intDemoPanFileGenerationCounter = 5 Then
                 MsgBox("Your 5 Attempt of File Generation in demo version is completed. Please contact Sample Software Solutions Ltd, 0000-0000000", MsgBoxStyle.Information)
                 Return
@@ -300,6 +300,7 @@ Partial Public Class frmMain
 
 
             UpdateCounter()
+            intDemoPanFileGenerationCounter += 1
 
             Dim saveFileDialog1 = New SaveFileDialog
             saveFileDialog1.Filter = "Microsoft Excel Files (*.csv)|*.csv"
