@@ -484,9 +484,10 @@ Partial Public Class frmMain
                 Next
                 ' Both files are written only after every row is processed, so an exception
                 ' mid-loop leaves both XML files as they were. Table lookup by name falls back to
-                ' case-insensitive matching, so "PANMaster" finds the "PANMAster" table.
-                dsPANMaster.Tables("PANMaster").WriteXml(Application.StartupPath & "\PANMAster.xml")
-                dsInvalidPANMaster.Tables("InvalidPANMaster").WriteXml(Application.StartupPath & "\InvalidPANMaster.xml")
+                ' case-insensitive matching, so "PANMaster" finds the "PANMAster" table. The schema
+                ' is written too, so a master without rows still reads back as a table.
+                dsPANMaster.Tables("PANMaster").WriteXml(Application.StartupPath & "\PANMAster.xml", XmlWriteMode.WriteSchema)
+                dsInvalidPANMaster.Tables("InvalidPANMaster").WriteXml(Application.StartupPath & "\InvalidPANMaster.xml", XmlWriteMode.WriteSchema)
 
             End If
             MessageBox.Show("PAN Verification Result Imported and Updated Successfully")

@@ -820,7 +820,7 @@ Partial Public Class frmMain
             UpdateCounter()
         End If
         ' The PAN master is saved only on the success path; an error skips this write.
-        dsPANMaster.Tables("PANMaster").WriteXml(Application.StartupPath & "\PANMAster.xml")
+        dsPANMaster.Tables("PANMaster").WriteXml(Application.StartupPath & "\PANMAster.xml", XmlWriteMode.WriteSchema)
 ' Normal completion falls through this label into the common exit.
 Err_Handler:
         btnViewReport.Enabled = True
