@@ -155,7 +155,9 @@ Public Class frmRegistrationNew
     End Sub
 
     Private Sub btnResetPassword_Click(sender As Object, e As EventArgs) Handles btnResetPassword.Click
-        Process.Start("https://crm.vendor.example/CRM/CrmResetPassword?UserID=" + txtRegisteredUserID.Text)
+        Dim strUrl As String = "https://crm.vendor.example/CRM/CrmResetPassword?UserID=" + txtRegisteredUserID.Text
+        ' Mono cannot hand a URL to the shell (mono/mono#19836), so there it goes to xdg-open.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", strUrl) Else Process.Start(strUrl)
 
     End Sub
 
