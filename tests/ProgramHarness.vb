@@ -9,7 +9,7 @@ Imports System.Threading
 ''' </summary>
 Public Module ProgramHarness
     Private uiThread As Thread
-    Public ReadOnly Property StartupPath As String = IO.Path.GetDirectoryName(GetType(VelteNo.frmMain).Assembly.Location)
+    Public ReadOnly Property StartupPath As String = Application.StartupPath
     ' The licence status that the registration dialog showed at the start.
     Public Property StatusShownAtStart As String
 
@@ -22,6 +22,7 @@ Public Module ProgramHarness
             uiThread.SetApartmentState(ApartmentState.STA)
             uiThread.IsBackground = True
             uiThread.Start()
+            AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf EndProgram
             Dim registration = WaitForForm(Of VelteNo.frmRegistrationNew)()
             StatusShownAtStart = OnUI(Function() registration.txtLicenseStatus.Text)
             Click(registration, "btnClose")
@@ -123,4 +124,12 @@ Public Module ProgramHarness
             Thread.Sleep(100)
         Loop
     End Function
+
+    ''' <summary>Ends the program's message loop before the test domain unloads, so that the
+    ''' unloading does not abort the UI thread in the middle of painting.</summary>
+    Private Sub EndProgram(sender As Object, e As EventArgs)
+        Dim anyForm = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.IsHandleCreated)
+        If anyForm IsNot Nothing Then anyForm.BeginInvoke(New Action(AddressOf Application.ExitThread))
+        uiThread.Join(10000)
+    End Sub
 End Module
