@@ -13,12 +13,14 @@ Public Class MainWindowTests
     ''' shows the registration dialog, which is closed.</summary>
     Private Shared Function LoadNewMainWindow(main As VelteNo.frmMain) As VelteNo.frmMain
         Dim restarted As VelteNo.frmMain = Nothing
+        LicenceTests.CloseShownRegistration()
         main.BeginInvoke(New Action(Sub()
                                         restarted = New VelteNo.frmMain()
                                         restarted.Show()
                                     End Sub))
         ClickAndWait(WaitForForm(Of VelteNo.frmRegistrationNew)(), "btnClose")
         WaitUntil(Function() restarted IsNot Nothing AndAlso OnUI(Function() restarted.Visible))
+        LicenceTests.CloseShownRegistration()
         Return restarted
     End Function
 
@@ -103,11 +105,13 @@ Public Class MainWindowTests
     <Fact>
     Public Sub AboutShowsVersionAndDemoAndItsButtonOpensTheRegistrationDialog()
         Dim main = StartProgram()
+        LicenceTests.CloseShownRegistration()
         PressKey(main, Keys.F12)
         Dim about = WaitForForm(Of VelteNo.frmAbout)()
         Assert.Equal({GetType(VelteNo.frmMain).Assembly.GetName().Version.ToString(), "Demo Version"}, OnUI(Function() {about.lblProgramVersion.Text, about.lblLicenseUpto.Text}))
         Click(about, "Button1")
         Dim registration = WaitForForm(Of VelteNo.frmRegistrationNew)()
+        Assert.True(OnUI(Function() registration.Modal))
         Assert.Equal("Demo", OnUI(Function() registration.txtLicenseStatus.Text))
         LicenceTests.CloseRegistration(registration)
         Assert.True(OnUI(Function() main.Enabled))
