@@ -23,6 +23,7 @@ Public Module ProgramHarness
             uiThread.SetApartmentState(ApartmentState.STA)
             uiThread.IsBackground = True
             uiThread.Start()
+            AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf EndProgram
             Dim registration = WaitForForm(Of VelteNo.frmRegistrationNew)()
             StatusShownAtStart = OnUI(Function() registration.txtLicenseStatus.Text)
             Click(registration, "btnClose")
@@ -133,5 +134,13 @@ Public Module ProgramHarness
         For Each setting As Configuration.SettingElement In section.Settings
             VelteNo.My.MySettings.Default.Item(setting.Name) = setting.Value.ValueXml.InnerText
         Next
+    End Sub
+
+    ''' <summary>Ends the program's message loop before the test domain unloads, so that the
+    ''' unloading does not abort the UI thread in the middle of painting.</summary>
+    Private Sub EndProgram(sender As Object, e As EventArgs)
+        Dim anyForm = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.IsHandleCreated)
+        If anyForm IsNot Nothing Then anyForm.BeginInvoke(New Action(AddressOf Application.ExitThread))
+        uiThread.Join(10000)
     End Sub
 End Module
