@@ -451,9 +451,6 @@ Partial Public Class frmMain
                     intPaymentMonthLastFY = Month(dtTempPaymentDate)
                     intPaymentMonth = Month(dtDueDT)
                     strDueDateforPayment = dtDueDT.ToString("dd/MM/yyyy")
-                    ' From here strPaymentDateYear holds the year of the due date, not of the
-                    ' payment date. The year differences below use it.
-                    strPaymentDateYear = CStr(Year(dtDueDT))
                     intDeductionMonth = Month(dtDeductionDate)
                     ' In this branch intMonths holds the day of the challan date.
                     intMonths = DatePart(DateInterval.Day, dtChallanDate)
@@ -567,11 +564,11 @@ Partial Public Class frmMain
                                 End If
                             ElseIf dtChallanDate > dtDueDT Then
                                 If intDeductionDay > intMonths Then
-                                    If Val(strDeductionYear) > CDbl(strChallanYear) Then
+                                    If Val(strChallanYear) > CDbl(strDeductionYear) Then
                                         If blnDoNotConsiderInterestMonthInCaseOfLastDateOfMonth = True And strDeductionDate = Date.DaysInMonth(dtDeductionDate.Year, dtDeductionDate.Month).ToString() & "/" & dtDeductionDate.ToString("MM/yyyy") Then
-                                            int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strDeductionYear) - Val(strChallanYear)) - intDeductionMonth
+                                            int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strChallanYear) - Val(strDeductionYear)) - intDeductionMonth
                                         Else
-                                            int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strDeductionYear) - Val(strChallanYear)) - intDeductionMonth + 1
+                                            int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strChallanYear) - Val(strDeductionYear)) - intDeductionMonth + 1
                                         End If
 
                                     Else
@@ -586,11 +583,11 @@ Partial Public Class frmMain
                                         End If
                                     End If
                                 Else
-                                    If Val(strDeductionYear) > CDbl(strChallanYear) Then
+                                    If Val(strChallanYear) > CDbl(strDeductionYear) Then
                                         If blnDoNotConsiderInterestMonthInCaseOfLastDateOfMonth = True And strDeductionDate = Date.DaysInMonth(dtDeductionDate.Year, dtDeductionDate.Month).ToString() & "/" & dtDeductionDate.ToString("MM/yyyy") Then
-                                            int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strDeductionYear) - Val(strChallanYear)) - intDeductionMonth
+                                            int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strChallanYear) - Val(strDeductionYear)) - intDeductionMonth
                                         Else
-                                            int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strDeductionYear) - Val(strChallanYear)) - intDeductionMonth + 1
+                                            int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strChallanYear) - Val(strDeductionYear)) - intDeductionMonth + 1
                                         End If
                                     Else
                                         If blnDoNotConsiderInterestMonthInCaseOfLastDateOfMonth = True And strDeductionDate = Date.DaysInMonth(dtDeductionDate.Year, dtDeductionDate.Month).ToString() & "/" & dtDeductionDate.ToString("MM/yyyy") Then
