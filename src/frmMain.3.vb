@@ -199,6 +199,8 @@ Partial Public Class frmMain
 
         strReturnDueDate = GetReturnDueDate(strFY, strQuarter, strDeductorType, strMessage, strForm)
         On Error GoTo Err_Handler1
+        dblTotal234EFees = 0
+        str234ENote = ""
         If chkLateReturnFiling.Checked = True Then
             lblStatus.Text = "Please wait : Processing Late Return Filing Status"
             ' This counter rises once per file, not per record.
@@ -226,6 +228,7 @@ Partial Public Class frmMain
                 End If
                 Dim strPAN As String = IIf(IsDBNull(dtFile.Select("C2='DD'")(intRows)("C10")), "", dtFile.Select("C2='DD'")(intRows)("C10"))
                 Dim blnValid As Boolean = False
+                strStatus = ""
                 If chkPANVerification.Checked = True Then
                     lblStatus.Text = "Please wait : Processing PAN Verification for PAN :" + strPAN + "(Deductee Record No. " & (intRows + 1).ToString & "/" & Val(dtFile.Select("C2='DD'").Length).ToString
                 End If
@@ -422,7 +425,7 @@ Partial Public Class frmMain
                     Dim intMonths As Integer = 0, intDays As Integer = 0, strInterval As String = "", strPaidDate As String = "", strDeductionDate As String = "", dblTDSDeducted As Double = 0, strChallanDate As String = "", strTDSPaidDate As String = "", dblTotalInterest As Double = 0
                     Dim blnOtherThanFebMarch As Boolean = False
                     Dim blnToBeCalculated As Boolean = True
-                    Dim dblLateDeductionInterest As Double, dblLatePaymentInterest As Double
+                    Dim dblLateDeductionInterest As Double = 0, dblLatePaymentInterest As Double = 0
                     If strDeductorType = "A" Or strDeductorType = "S" Then
                         blnOtherThanFebMarch = True
                     Else
@@ -526,6 +529,7 @@ Partial Public Class frmMain
 
                     Dim strPAN As String = IIf(IsDBNull(dtFile.Select("C2='SD'")(intRows)("C7")), "", dtFile.Select("C2='SD'")(intRows)("C7"))
                     Dim blnValid As Boolean = False
+                    strStatus = ""
 
                     'Finding Out Not Available PAN Count
                     If strPAN = "PANAPPLIED" Or strPAN = "PANINVALID" Or strPAN = "PANNOTAVBL" Then
