@@ -74,6 +74,9 @@ Public Module ProgramHarness
     Public Function Click(form As Form, name As String) As Func(Of Boolean)
         Dim done As Boolean = False
         Dim control = Find(Of Control)(form, name)
+        ' The click runs in the UI thread's own context, as a user's click does: a flowed test-thread
+        ' context would bring the test thread's culture with it.
+        Dim flow = ExecutionContext.SuppressFlow()
         form.BeginInvoke(New Action(Sub()
                                         Try
                                             If TypeOf control Is Button Then
@@ -88,6 +91,7 @@ Public Module ProgramHarness
                                             done = True
                                         End Try
                                     End Sub))
+        flow.Undo()
         Return Function() done
     End Function
 
@@ -123,4 +127,22 @@ Public Module ProgramHarness
             Thread.Sleep(100)
         Loop
     End Function
+
+    ''' <summary>Waits for the program's open-file dialog, types the path into its file name box and
+    ''' presses Open.</summary>
+    Public Sub AnswerFileDialog(path As String)
+        WaitUntil(Function() OnUI(Function()
+                                      Dim dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
+                                      If dialog Is Nothing Then Return False
+                                      Dim controls As New List(Of Control) From {dialog}
+                                      Dim i = 0
+                                      Do While i < controls.Count
+                                          controls.AddRange(controls(i).Controls.Cast(Of Control)())
+                                          i += 1
+                                      Loop
+                                      controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                      controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                                      Return True
+                                  End Function))
+    End Sub
 End Module
