@@ -11,7 +11,7 @@ Partial Public Class frmMain
         If LicenseType = VelteNo.TPDNF.License_Type.DEMO_ACTIVE Then
             ' The demo stops at 10 runs. Runs that exit early or fail never reach UpdateCounter,
             ' so they do not count.
-            If intDemoCounter = 10 Then
+            If intDemoCounter >= 10 Then
                 MsgBox("Your 10 Attempt of File Processing in demo version is completed. Please contact Sample Software Services, 555-0100", MsgBoxStyle.Information)
                 Exit Sub
             End If

@@ -150,6 +150,9 @@ Public Class LicenceTests
             WaitUntil(done)
             Assert.StartsWith("File not verified.", Assert.Single(ClickAndWait(main, "btnVerifyFile")))
             Assert.StartsWith("Your 10 Attempt of File Processing in demo version is completed.", Assert.Single(ClickAndWait(main, "btnStartProcessing")))
+            ' A PAN file made after the tenth run counts one more run: still refused.
+            VelteNo.TPDNF.intDemoCounter = 11
+            Assert.StartsWith("Your 10 Attempt of File Processing in demo version is completed.", Assert.Single(ClickAndWait(main, "btnStartProcessing")))
         Finally
             IO.File.WriteAllText(counterFile, saved)
             VelteNo.TPDNF.intDemoCounter = savedCounter
