@@ -74,6 +74,9 @@ Public Module ProgramHarness
     Public Function Click(form As Form, name As String) As Func(Of Boolean)
         Dim done As Boolean = False
         Dim control = Find(Of Control)(form, name)
+        ' The handler runs with the program's own thread culture, not the test thread's, which
+        ' BeginInvoke would otherwise carry over.
+        Using ExecutionContext.SuppressFlow()
         form.BeginInvoke(New Action(Sub()
                                         Try
                                             If TypeOf control Is Button Then
@@ -88,6 +91,7 @@ Public Module ProgramHarness
                                             done = True
                                         End Try
                                     End Sub))
+        End Using
         Return Function() done
     End Function
 
