@@ -100,7 +100,9 @@ Public Module TPDNF
             Sub(sender As Object, e As Drawing.Printing.PrintPageEventArgs)
                 Dim fntTitle As New Font("Arial", 12, FontStyle.Bold)
                 Dim fntCell As New Font("Arial", 7)
-                Dim rctPage As Rectangle = e.MarginBounds
+                ' Mono's preview draws on a portrait page even when landscape is asked for: keep to
+                ' the part of the margins that the page really has.
+                Dim rctPage As Rectangle = Rectangle.Intersect(e.MarginBounds, Rectangle.Truncate(e.Graphics.VisibleClipBounds))
                 Dim sngLine As Single = fntCell.GetHeight(e.Graphics) * 2 + 2
                 Dim sngTotal As Single = 0
                 For Each c As Integer In lstColumns
