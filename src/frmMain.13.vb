@@ -365,8 +365,8 @@ Partial Public Class frmMain
 
         'Other Short Fee
 
+        frmReport.sprFees_Sheet1.ClearRange(0, 0, frmReport.sprFees_Sheet1.RowCount, frmReport.sprFees_Sheet1.ColumnCount, True)
         If dblTotal234EFees > 0 Then
-            frmReport.sprFees_Sheet1.ClearRange(0, 0, frmReport.sprFees_Sheet1.RowCount, frmReport.sprFees_Sheet1.ColumnCount, True)
 
             ' Both dates are parsed with the current culture; a value that does not parse throws
             ' and ends in the error handler.

@@ -38,16 +38,6 @@ Public Class LicenceTests
         Return found
     End Function
 
-    ''' <summary>Types a path into the open file dialog and presses its Open button.</summary>
-    Friend Shared Sub AnswerFileDialog(path As String)
-        Dim dialog = WaitForDialog("DialogForm")
-        OnUI(Sub()
-                 Dim controls = dialog.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(c.Controls.Cast(Of Control)()))
-                 controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = path
-                 controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-             End Sub)
-    End Sub
-
     ''' <summary>Types an answer into the input box and presses OK.</summary>
     Private Shared Sub AnswerInputBox(text As String)
         Dim box = WaitForDialog("Form")

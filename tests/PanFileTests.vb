@@ -12,8 +12,16 @@ Public Class PanFileTests
     Private ReadOnly validMaster As String = IO.Path.Combine(Application.StartupPath, "PANMAster.xml")
     Private ReadOnly invalidMaster As String = IO.Path.Combine(Application.StartupPath, "InvalidPANMaster.xml")
 
+    ' The option boxes are put back as the program starts with them.
     Public Sub Dispose() Implements IDisposable.Dispose
         If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        Dim main = StartProgram()
+        OnUI(Sub()
+                 For Each box In {main.chkShortDeduction, main.chkLatePayment, main.chkLateReturnFiling, main.chkPANNotPresent}
+                     box.Checked = True
+                 Next
+                 main.chkRecheckAlreadyVerifiedPAN.Checked = False
+             End Sub)
     End Sub
 
     ' One "^" record: field 1 the line number, field 2 the record type, then (field number, value)
@@ -54,27 +62,10 @@ Public Class PanFileTests
     End Function
 
     ' Clicks a button whose handler shows a file dialog, types into the dialog the path made from
-    ' the file name it proposes, presses Open/Save and waits for the handler, answering its
-    ' message boxes; returns their texts.
+    ' the file name it proposes and waits for the handler, answering its message boxes; returns
+    ' their texts.
     Private Shared Function ClickAndPickFile(main As Form, button As String, pathFor As Func(Of String, String)) As List(Of String)
-        Dim done = Click(main, button)
-        Dim dialog As Form = Nothing
-        WaitUntil(Function() OnUI(Function()
-                                      dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
-                                      Return dialog IsNot Nothing
-                                  End Function))
-        OnUI(Sub()
-                 Dim box = dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-                 box.Text = pathFor(box.Text)
-                 CType(dialog.AcceptButton, Button).PerformClick()
-             End Sub)
-        Dim messages As New List(Of String)
-        WaitUntil(Function()
-                      Dim text = AnswerMessage(DialogResult.OK, 0)
-                      If text IsNot Nothing Then messages.Add(text)
-                      Return done()
-                  End Function, 300)
-        Return messages
+        Return ClickAndWait(main, button, fileFor:=pathFor)
     End Function
 
     ' Create PAN Ver. File, saved in the test folder under the name the dialog proposes.

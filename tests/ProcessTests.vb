@@ -230,6 +230,11 @@ Public Class ProcessTests
         Assert.Equal({"12400", "", "138000", "80000"}, Flags("SD", "C81"))
         Assert.Equal({"", "", "1", "1"}, Flags("SD", "C62"))
         Assert.Equal({"", "", "1", ""}, Flags("SD", "C86"))
+        ' Nor does the late fee report keep the first file's fee.
+        Assert.Empty(ClickAndWait(main, "btnViewReport"))
+        Dim report = WaitForForm(Of VelteNo.frmReport)()
+        Assert.Equal("", OnUI(Function() report.sprFees_Sheet1.Cells(0, 6).Text))
+        OnUI(Sub() report.Close())
     End Sub
 
     ' The fee u/s 234E is 200 a day after the due date, up to the tax deducted (17,400 here).

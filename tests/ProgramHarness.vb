@@ -99,8 +99,9 @@ Public Module ProgramHarness
 
     ''' <summary>Clicks and waits until the handler has returned, answering every message box on
     ''' the way with OK/Yes; returns the texts of the message boxes in order.</summary>
-    Public Function ClickAndWait(form As Form, name As String, Optional answer As DialogResult = DialogResult.OK) As List(Of String)
+    Public Function ClickAndWait(form As Form, name As String, Optional answer As DialogResult = DialogResult.OK, Optional fileFor As Func(Of String, String) = Nothing) As List(Of String)
         Dim done = Click(form, name)
+        If fileFor IsNot Nothing Then AnswerFileDialog(fileFor)
         Dim messages As New List(Of String)
         WaitUntil(Function()
                       Dim text = AnswerMessage(answer, 0)
@@ -148,21 +149,24 @@ Public Module ProgramHarness
         uiThread.Join(10000)
     End Sub
 
-    ''' <summary>Waits for the program's open-file dialog, types the path into its file name box and
-    ''' presses Open.</summary>
-    Public Sub AnswerFileDialog(path As String)
+    ''' <summary>Waits for the program's file dialog (Mono's own form), types into its file name
+    ''' box the path made from the name it proposes and presses its Open or Save button.</summary>
+    Public Sub AnswerFileDialog(pathFor As Func(Of String, String))
+        Dim dialog As Form = Nothing
         WaitUntil(Function() OnUI(Function()
-                                      Dim dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
-                                      If dialog Is Nothing Then Return False
-                                      Dim controls As New List(Of Control) From {dialog}
-                                      Dim i = 0
-                                      Do While i < controls.Count
-                                          controls.AddRange(controls(i).Controls.Cast(Of Control)())
-                                          i += 1
-                                      Loop
-                                      controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                      controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
-                                      Return True
+                                      dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
+                                      Return dialog IsNot Nothing
                                   End Function))
+        ' Mono's dialog lists its folder on a worker thread, which fails if the dialog has closed.
+        Thread.Sleep(1000)
+        OnUI(Sub()
+                 Dim box = dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+                 box.Text = pathFor(box.Text)
+                 CType(dialog.AcceptButton, Button).PerformClick()
+             End Sub)
+    End Sub
+
+    Public Sub AnswerFileDialog(path As String)
+        AnswerFileDialog(Function(proposed) path)
     End Sub
 End Module

@@ -17,7 +17,7 @@ Public Class ReportTests
         For Each f In IO.Directory.GetFiles(data)
             IO.File.Copy(f, IO.Path.Combine(dir, IO.Path.GetFileName(f)))
         Next
-        ' A PAN master saved with no rows is not read back (frmMain.3.vb:29-33): start without one.
+        ' No PAN is verified yet.
         IO.File.Delete(IO.Path.Combine(Application.StartupPath, "PANMAster.xml"))
         OnUI(Sub()
                  main.txtTextFilePath.Text = IO.Path.Combine(dir, "Q1RPT.txt")
@@ -114,12 +114,7 @@ Public Class ReportTests
         IO.Directory.CreateDirectory(dir)
         Dim done = Click(rpt, "btnExportToExcel")
         Assert.StartsWith("The report will be exported in Excel Format only.", AnswerMessage(DialogResult.Yes))
-        WaitUntil(Function() OnUI(Function() Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Text = "Save As" AndAlso f.Visible)))
-        OnUI(Sub()
-                 Dim dlg = Application.OpenForms.Cast(Of Form)().First(Function(f) f.Text = "Save As" AndAlso f.Visible)
-                 dlg.Controls.OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = IO.Path.Combine(dir, "PAN.Q1.xls")
-                 dlg.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
-             End Sub)
+        AnswerFileDialog(IO.Path.Combine(dir, "PAN.Q1.xls"))
         Assert.Equal("Report Successfully exported on " & dir & "\PAN.xls", AnswerMessage())
         WaitUntil(done)
         Dim html = IO.File.ReadAllText(IO.Path.Combine(dir, "PAN.xls"))
