@@ -46,7 +46,7 @@ Partial Public Class frmMain
 
             End Try
 
-            driver.Navigate("https://traces.tdscpc.gov.in/auth/login/loginScreen")
+            driver.Navigate(My.Settings.TracesPortalUrl & "/auth/login/loginScreen")
             driver.BringToFront()
 
             Dim nCount As Integer = 1
@@ -75,7 +75,7 @@ Partial Public Class frmMain
 
             ' Waits for the user to complete login by hand. Ends on reaching the deductor
             ' dashboard, when blnStop is set, or when the URL comes back empty.
-            While String.IsNullOrEmpty(driver.Url) = False And driver.Url <> "https://traces.tdscpc.gov.in/auth/deductor-dashboard/deductorDashboard" And blnStop = False And Not IsNothing(driver)
+            While String.IsNullOrEmpty(driver.Url) = False And driver.Url <> My.Settings.TracesPortalUrl & "/auth/deductor-dashboard/deductorDashboard" And blnStop = False And Not IsNothing(driver)
 
                 Await Task.Delay(100)
                 System.Windows.Forms.Application.DoEvents()
@@ -89,7 +89,7 @@ Partial Public Class frmMain
             ' An empty URL also ends the wait, so bulk verification is opened only while a page is
             ' loaded.
             If String.IsNullOrEmpty(driver.Url) = False Then
-                driver.Navigate("https://traces.tdscpc.gov.in/auth/pan-verification/bulk-pan-verification")
+                driver.Navigate(My.Settings.TracesPortalUrl & "/auth/pan-verification/bulk-pan-verification")
             End If
         Catch ex As Exception
             ' Any failure above, including navigation, leads to the tab-based login below instead

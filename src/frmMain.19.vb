@@ -77,7 +77,7 @@ Partial Public Class frmMain
             SendKeys.SendWait(txtPassword.Text)
 
             ' Exits on the dashboard URL, an empty URL, or the stop flag.
-            While (Not String.IsNullOrEmpty(driver.Url()) And driver.Url() <> "https://traces.tdscpc.gov.in/auth/deductor-dashboard/deductorDashboard" And Not TPDNF.blnStop And Not IsNothing(driver))
+            While (Not String.IsNullOrEmpty(driver.Url()) And driver.Url() <> My.Settings.TracesPortalUrl & "/auth/deductor-dashboard/deductorDashboard" And Not TPDNF.blnStop And Not IsNothing(driver))
                 Await Task.Delay(100)
                 Application.DoEvents()
                 Await Task.Delay(100)
@@ -85,7 +85,7 @@ Partial Public Class frmMain
             Await Task.Delay(100)
             ' Also runs after a stop, as long as the URL is not empty.
             If Not String.IsNullOrEmpty(driver.Url()) Then
-                driver.Navigate("https://traces.tdscpc.gov.in/auth/pan-verification/bulk-pan-verification")
+                driver.Navigate(My.Settings.TracesPortalUrl & "/auth/pan-verification/bulk-pan-verification")
             End If
         Catch ex As Exception
 

@@ -26,3 +26,16 @@ Namespace My
         End Property
     End Module
 End Namespace
+
+' The TRACES portal's address (frmMain.18.vb, frmMain.19.vb): the pages are named below it.
+Namespace My
+    Partial Friend NotInheritable Class MySettings
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("https://traces.tdscpc.gov.in")>
+        Public ReadOnly Property TracesPortalUrl() As String
+            Get
+                Return CType(Me("TracesPortalUrl"), String)
+            End Get
+        End Property
+    End Class
+End Namespace
