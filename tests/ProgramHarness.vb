@@ -17,6 +17,7 @@ Public Module ProgramHarness
     ''' main window to be enabled.</summary>
     Public Function StartProgram() As VelteNo.frmMain
         If uiThread Is Nothing Then
+            LoadProgramSettings()
             Dim entry As MethodInfo = GetType(VelteNo.frmMain).Assembly.EntryPoint
             uiThread = New Thread(Sub() entry.Invoke(Nothing, New Object() {New String() {}}))
             uiThread.SetApartmentState(ApartmentState.STA)
@@ -123,4 +124,14 @@ Public Module ProgramHarness
             Thread.Sleep(100)
         Loop
     End Function
+
+    ''' <summary>Gives the program the settings of its app.config (the test assembly's config, see
+    ''' the .vbproj): Mono's settings provider reads only the entry assembly's config file, and the
+    ''' test domain has no entry assembly, so My.Settings would keep the code's defaults.</summary>
+    Public Sub LoadProgramSettings()
+        Dim section = CType(Configuration.ConfigurationManager.GetSection("applicationSettings/VelteNo.My.MySettings"), Configuration.ClientSettingsSection)
+        For Each setting As Configuration.SettingElement In section.Settings
+            VelteNo.My.MySettings.Default.Item(setting.Name) = setting.Value.ValueXml.InnerText
+        Next
+    End Sub
 End Module
