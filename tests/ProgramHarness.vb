@@ -27,6 +27,10 @@ Public Module ProgramHarness
             Dim registration = WaitForForm(Of VelteNo.frmRegistrationNew)()
             StatusShownAtStart = OnUI(Function() registration.txtLicenseStatus.Text)
             Click(registration, "btnClose")
+            ' When the start has finished it shows the dialog once more, not modal
+            ' (frmMain.10.vb:234-236); a user closes it again.
+            WaitUntil(Function() OnUI(Function() registration.Visible AndAlso Not registration.Modal))
+            ClickAndWait(registration, "btnClose")
         End If
         Dim main = WaitForForm(Of VelteNo.frmMain)()
         WaitUntil(Function() OnUI(Function() main.Enabled AndAlso main.Visible))
