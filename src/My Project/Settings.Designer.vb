@@ -12,24 +12,8 @@ Namespace My
                 Return CType(Me("VelteNo_in_gov_incometaxindiaefiling_itrvstatusService"), String)
             End Get
         End Property
-    End Class
-End Namespace
 
-Namespace My
-    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
-    Friend Module MySettingsProperty
-        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
-        Friend ReadOnly Property Settings() As Global.VelteNo.My.MySettings
-            Get
-                Return Global.VelteNo.My.MySettings.Default
-            End Get
-        End Property
-    End Module
-End Namespace
-
-' The vendor site's addresses: the product-version API (CheckUpdate) and the chromedriver download.
-Namespace My
-    Partial Friend NotInheritable Class MySettings
+        ' The vendor site's addresses: the product-version API (CheckUpdate) and the chromedriver download.
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("https://products.vendor.example/api/productversion?productname=TaxPro%20TDS%20Default%20Notifier&type=AutoUpdate")>
         Public ReadOnly Property ProductVersionUrl() As String
@@ -45,12 +29,8 @@ Namespace My
                 Return CType(Me("ChromeDriverUrl"), String)
             End Get
         End Property
-    End Class
-End Namespace
 
-' The TRACES portal's address (frmMain.18.vb, frmMain.19.vb): the pages are named below it.
-Namespace My
-    Partial Friend NotInheritable Class MySettings
+        ' The TRACES portal's address (frmMain.18.vb, frmMain.19.vb): the pages are named below it.
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("https://traces.tdscpc.gov.in")>
         Public ReadOnly Property TracesPortalUrl() As String
@@ -59,4 +39,16 @@ Namespace My
             End Get
         End Property
     End Class
+End Namespace
+
+Namespace My
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+    Friend Module MySettingsProperty
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>
+        Friend ReadOnly Property Settings() As Global.VelteNo.My.MySettings
+            Get
+                Return Global.VelteNo.My.MySettings.Default
+            End Get
+        End Property
+    End Module
 End Namespace
