@@ -5,17 +5,9 @@ Imports System.Reflection
 ''' ETTDNSYS.xml across starts.
 ''' </summary>
 Public Class LicenceTests
-    ''' <summary>After the registration dialog's Close, a start shows it again without blocking
-    ''' (frmMain.10.vb:236); a user closes it once more before opening it from About.</summary>
-    Friend Shared Sub CloseShownRegistration()
-        Dim shown = OnUI(Function() Application.OpenForms.OfType(Of VelteNo.frmRegistrationNew)().FirstOrDefault(Function(f) f.Visible))
-        If shown IsNot Nothing Then ClickAndWait(shown, "btnClose")
-    End Sub
-
     ''' <summary>Opens the registration dialog as a user does after the start: the About link,
     ''' then its Activation Window button.</summary>
     Friend Shared Function OpenRegistration(main As VelteNo.frmMain) As VelteNo.frmRegistrationNew
-        CloseShownRegistration()
         Click(main, "lblAbout")
         Click(WaitForForm(Of VelteNo.frmAbout)(), "Button1")
         Dim registration = WaitForForm(Of VelteNo.frmRegistrationNew)()

@@ -13,14 +13,12 @@ Public Class MainWindowTests
     ''' shows the registration dialog, which is closed.</summary>
     Private Shared Function LoadNewMainWindow(main As VelteNo.frmMain) As VelteNo.frmMain
         Dim restarted As VelteNo.frmMain = Nothing
-        LicenceTests.CloseShownRegistration()
         main.BeginInvoke(New Action(Sub()
                                         restarted = New VelteNo.frmMain()
                                         restarted.Show()
                                     End Sub))
-        ClickAndWait(WaitForForm(Of VelteNo.frmRegistrationNew)(), "btnClose")
+        CloseRegistrationAtStart(WaitForForm(Of VelteNo.frmRegistrationNew)())
         WaitUntil(Function() restarted IsNot Nothing AndAlso OnUI(Function() restarted.Visible))
-        LicenceTests.CloseShownRegistration()
         Return restarted
     End Function
 
@@ -105,7 +103,6 @@ Public Class MainWindowTests
     <Fact>
     Public Sub AboutShowsVersionAndDemoAndItsButtonOpensTheRegistrationDialog()
         Dim main = StartProgram()
-        LicenceTests.CloseShownRegistration()
         PressKey(main, Keys.F12)
         Dim about = WaitForForm(Of VelteNo.frmAbout)()
         Assert.Equal({GetType(VelteNo.frmMain).Assembly.GetName().Version.ToString(), "Demo Version"}, OnUI(Function() {about.lblProgramVersion.Text, about.lblLicenseUpto.Text}))

@@ -26,16 +26,20 @@ Public Module ProgramHarness
             AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf EndProgram
             Dim registration = WaitForForm(Of VelteNo.frmRegistrationNew)()
             StatusShownAtStart = OnUI(Function() registration.txtLicenseStatus.Text)
-            Click(registration, "btnClose")
-            ' When the start has finished it shows the dialog once more, not modal
-            ' (frmMain.10.vb:234-236); a user closes it again.
-            WaitUntil(Function() OnUI(Function() registration.Visible AndAlso Not registration.Modal))
-            ClickAndWait(registration, "btnClose")
+            CloseRegistrationAtStart(registration)
         End If
         Dim main = WaitForForm(Of VelteNo.frmMain)()
         WaitUntil(Function() OnUI(Function() main.Enabled AndAlso main.Visible))
         Return main
     End Function
+
+    ''' <summary>Closes the registration dialog of a main window's Load. When the Load has finished
+    ''' it shows the dialog once more, not modal (frmMain.10.vb:234-236); a user closes it again.</summary>
+    Public Sub CloseRegistrationAtStart(registration As VelteNo.frmRegistrationNew)
+        Click(registration, "btnClose")
+        WaitUntil(Function() OnUI(Function() registration.Visible AndAlso Not registration.Modal))
+        ClickAndWait(registration, "btnClose")
+    End Sub
 
     ''' <summary>Runs a function on the program's UI thread and returns its result.</summary>
     Public Function OnUI(Of T)(f As Func(Of T)) As T

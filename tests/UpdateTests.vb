@@ -10,10 +10,10 @@ Public Class UpdateTests
 
     ' The program checks once at its start (frmMain_Load); the test runs the same background worker
     ' again against a site offering the given version and returns the message box's text, if any.
-    ' The caption is set after the registration dialog, so once it shows, Load has started the
-    ' first check, and IsBusy turns False only when that check's completion handler runs.
+    ' StartProgram returns once Load has started the first check; IsBusy turns False only when
+    ' that check's completion handler runs.
     Private Shared Function RunUpdateCheck(main As VelteNo.frmMain, version As String, notification As String) As String
-        WaitUntil(Function() OnUI(Function() main.Text.EndsWith("[Demo Version]") AndAlso Not main.bgUpdate.IsBusy))
+        WaitUntil(Function() OnUI(Function() Not main.bgUpdate.IsBusy))
         Dim site = StartVendorSite(version, notification)
         Try
             OnUI(Sub() main.bgUpdate.RunWorkerAsync())
