@@ -100,9 +100,15 @@ Public Module TPDNF
             Sub(sender As Object, e As Drawing.Printing.PrintPageEventArgs)
                 Dim fntTitle As New Font("Arial", 12, FontStyle.Bold)
                 Dim fntCell As New Font("Arial", 7)
-                ' Mono's preview draws on a portrait page even when landscape is asked for: keep to
-                ' the part of the margins that the page really has.
-                Dim rctPage As Rectangle = Rectangle.Intersect(e.MarginBounds, Rectangle.Truncate(e.Graphics.VisibleClipBounds))
+                ' Mono gives a portrait page even when landscape is asked for: keep to the part of the
+                ' margins that the page really has.
+                Dim rctPage As RectangleF = Rectangle.Intersect(e.MarginBounds, e.PageBounds)
+                If Not doc.PrintController.IsPreview Then
+                    ' Mono's printer places text in points whatever the page unit: lay the page out in
+                    ' points (0.72 to a hundredth of an inch).
+                    e.Graphics.PageUnit = GraphicsUnit.Point
+                    rctPage = New RectangleF(rctPage.X * 0.72F, rctPage.Y * 0.72F, rctPage.Width * 0.72F, rctPage.Height * 0.72F)
+                End If
                 Dim sngLine As Single = fntCell.GetHeight(e.Graphics) * 2 + 2
                 Dim sngTotal As Single = 0
                 For Each c As Integer In lstColumns
@@ -133,6 +139,19 @@ Public Module TPDNF
                 e.HasMorePages = intRow < sheet.RowCount
             End Sub
         Using dlgPreview As New PrintPreviewDialog With {.Document = doc, .Text = strTitle, .WindowState = FormWindowState.Maximized}
+            ' Mono's preview has a ToolBar whose first button, Print, prints nothing: print the
+            ' document from it to the default printer, then give it back to the preview, which
+            ' prints it again to redraw (Windows' preview has no ToolBar).
+            For Each tlbPreview As ToolBar In dlgPreview.Controls.OfType(Of ToolBar)()
+                AddHandler tlbPreview.ButtonClick,
+                    Sub(sender As Object, e As ToolBarButtonClickEventArgs)
+                        If e.Button IsNot tlbPreview.Buttons(0) Then Return
+                        Dim ctlPreview As Drawing.Printing.PrintController = doc.PrintController
+                        doc.PrintController = New Drawing.Printing.StandardPrintController()
+                        doc.Print()
+                        doc.PrintController = ctlPreview
+                    End Sub
+            Next
             dlgPreview.ShowDialog()
         End Using
     End Sub

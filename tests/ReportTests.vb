@@ -105,6 +105,25 @@ Public Class ReportTests
         ClickAndWait(rpt, "btnClose")
     End Sub
 
+    ' The preview's own Print button (Mono's ToolBar) puts the report on the default cups-pdf queue.
+    <Fact>
+    Public Sub PrintOfThePreviewSendsTheReportToThePrinter()
+        Dim CompletedJobs = Function() Process.Start(New ProcessStartInfo("lpstat", "-W completed -o") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+        Dim rpt = ViewAllReport(ProcessReturn(True))
+        ClickAndWait(rpt, "radShortPaymentReport")
+        Dim jobsBefore = CompletedJobs()
+        Dim done = Click(rpt, "btnPreview")
+        Dim preview = WaitForForm(Of PrintPreviewDialog)()
+        OnUI(Sub()
+                 Dim bar = preview.Controls.OfType(Of ToolBar)().Single()
+                 GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(0))})
+             End Sub)
+        WaitUntil(Function() CompletedJobs() > jobsBefore)
+        OnUI(Sub() preview.Close())
+        WaitUntil(done)
+        ClickAndWait(rpt, "btnClose")
+    End Sub
+
     ' The Save dialog (Mono's own form) is driven: the file name box is typed and Save clicked.
     <Fact>
     Public Sub ExportToExcelWritesTheShownGridAsAnHtmlTable()
