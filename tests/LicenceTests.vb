@@ -111,9 +111,6 @@ Public Class LicenceTests
     <Fact>
     Public Sub TheRunAfterTheTenthIsRefusedAlsoAfterARestart()
         Dim main = StartProgram()
-        ' Where the program keeps the count: the System folder, "" under Mono, so /ETTDNSYS.xml.
-        Dim counterFile = Environment.GetFolderPath(Environment.SpecialFolder.System) & "\ETTDNSYS.xml"
-        Dim saved = IO.File.ReadAllText(counterFile)
         Dim savedCounter = VelteNo.TPDNF.intDemoCounter
         Dim returnFile = IO.Path.Combine(IO.Path.GetTempPath(), "VelteNoDemo.txt")
         IO.File.WriteAllText(returnFile, "")
@@ -136,7 +133,6 @@ Public Class LicenceTests
             VelteNo.TPDNF.intDemoCounter = 11
             Assert.StartsWith("Your 10 Attempt of File Processing in demo version is completed.", Assert.Single(ClickAndWait(main, "btnStartProcessing")))
         Finally
-            IO.File.WriteAllText(counterFile, saved)
             VelteNo.TPDNF.intDemoCounter = savedCounter
             OnUI(Sub()
                      main.txtTextFilePath.Text = ""

@@ -12,12 +12,16 @@ Public Module ProgramHarness
     Public ReadOnly Property StartupPath As String = Application.StartupPath
     ' The licence status that the registration dialog showed at the start.
     Public Property StatusShownAtStart As String
+    ' The demo run count file (in the System folder, "" under Mono) as the program found it.
+    Private ReadOnly DemoCountFile As String = Environment.GetFolderPath(Environment.SpecialFolder.System) & "\ETTDNSYS.xml"
+    Private demoCountBytes As Byte()
 
     ''' <summary>Starts the program once, closes the demo registration dialog and waits for the
     ''' main window to be enabled.</summary>
     Public Function StartProgram() As VelteNo.frmMain
         If uiThread Is Nothing Then
             LoadProgramSettings()
+            demoCountBytes = IO.File.ReadAllBytes(DemoCountFile)
             Dim entry As MethodInfo = GetType(VelteNo.frmMain).Assembly.EntryPoint
             uiThread = New Thread(Sub() entry.Invoke(Nothing, New Object() {New String() {}}))
             uiThread.SetApartmentState(ApartmentState.STA)
@@ -150,11 +154,13 @@ Public Module ProgramHarness
     End Sub
 
     ''' <summary>Ends the program's message loop before the test domain unloads, so that the
-    ''' unloading does not abort the UI thread in the middle of painting.</summary>
+    ''' unloading does not abort the UI thread in the middle of painting, and puts back the demo run
+    ''' count file as the program found it: the tests' runs hand out no runs.</summary>
     Private Sub EndProgram(sender As Object, e As EventArgs)
         Dim anyForm = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.IsHandleCreated)
         If anyForm IsNot Nothing Then anyForm.BeginInvoke(New Action(AddressOf Application.ExitThread))
         uiThread.Join(10000)
+        IO.File.WriteAllBytes(DemoCountFile, demoCountBytes)
     End Sub
 
     ''' <summary>Waits for the program's file dialog (Mono's own form), types into its file name
