@@ -108,7 +108,7 @@ Public Class ReportTests
     ' The preview's own Print button (Mono's ToolBar) puts the report on the default cups-pdf queue.
     <Fact>
     Public Sub PrintOfThePreviewSendsTheReportToThePrinter()
-        Dim CompletedJobs = Function() Process.Start(New ProcessStartInfo("lpstat", "-W completed -o") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length
+        Dim CompletedJobs = Function() Process.Start(New ProcessStartInfo("lpstat", "-W completed -o") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
         Dim rpt = ViewAllReport(ProcessReturn(True))
         ClickAndWait(rpt, "radShortPaymentReport")
         Dim jobsBefore = CompletedJobs()
@@ -118,7 +118,8 @@ Public Class ReportTests
                  Dim bar = preview.Controls.OfType(Of ToolBar)().Single()
                  GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bar, New Object() {New ToolBarButtonClickEventArgs(bar.Buttons(0))})
              End Sub)
-        WaitUntil(Function() CompletedJobs() > jobsBefore)
+        ' The list of completed jobs changes (counting would stop at CUPS' limit of kept jobs).
+        WaitUntil(Function() CompletedJobs() <> jobsBefore)
         OnUI(Sub() preview.Close())
         WaitUntil(done)
         ClickAndWait(rpt, "btnClose")
