@@ -34,6 +34,7 @@ L1:
                 ' A Broken connection is replaced with a new object rather than reopened. Open,
                 ' Connecting, Executing and Fetching states are left untouched.
                 If TPDNF.cnTPTDSMySQL.State = ConnectionState.Closed Or TPDNF.cnTPTDSMySQL.State = ConnectionState.Broken Then
+                    TPDNF.cnTPTDSMySQL.Dispose()
                     TPDNF.cnTPTDSMySQL = New MySql.Data.MySqlClient.MySqlConnection(TPDNF.strRegConnectionString)
                     TPDNF.cnTPTDSMySQL.Open()
                 End If
@@ -44,6 +45,7 @@ L1:
                 TPDNF.cnTPTDS.Open()
             Else
                 If TPDNF.cnTPTDS.State = ConnectionState.Closed Or TPDNF.cnTPTDS.State = ConnectionState.Broken Then
+                    TPDNF.cnTPTDS.Dispose()
                     TPDNF.cnTPTDS = New System.Data.SqlClient.SqlConnection(TPDNF.strRegConnectionString)
                     TPDNF.cnTPTDS.Open()
                 End If
@@ -151,10 +153,7 @@ L1:
         ' CheckDatabaseConnection then sees Closed and creates a new connection.
         DrData = cmdData.ExecuteReader(CommandBehavior.CloseConnection)
         If (DrData.HasRows = True) Then
-            While (DrData.Read())
-                dtData.Load(DrData)
-                Exit While
-            End While
+            dtData.Load(DrData)
         End If
         DrData.Close()
 L0:
@@ -235,9 +234,10 @@ L0:
 
         cmdData.CommandType = CommandType.Text
         drData = cmdData.ExecuteReader(CommandBehavior.Default)
-        If drData.Read Then
+        If drData.HasRows Then
             dtData.Load(drData)
         End If
+        drData.Close()
 
 L0:
         Return dtData

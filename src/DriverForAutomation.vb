@@ -68,10 +68,10 @@ Public Class DriverForAutomation
         For Each inputElement As IWebElement In input_elements
             ' Stops at the first input whose aria-label contains the phrase. SendKeys adds to any
             ' text already in the field rather than replacing it.
-            If ValueType = LoginInputType.LoginID And inputElement.GetAttribute("aria-label").ToString.Contains("Enter Your User ID") Then
+            If ValueType = LoginInputType.LoginID And (inputElement.GetAttribute("aria-label") & "").Contains("Enter Your User ID") Then
                 inputElement.SendKeys(strValue)
                 Exit For
-            ElseIf ValueType = LoginInputType.Password And inputElement.GetAttribute("aria-label").ToString.Contains("Enter Your Password") Then
+            ElseIf ValueType = LoginInputType.Password And (inputElement.GetAttribute("aria-label") & "").Contains("Enter Your Password") Then
                 inputElement.SendKeys(strValue)
                 Exit For
             End If
@@ -83,12 +83,6 @@ Public Class DriverForAutomation
             DeleteScopeDirectory()
         Catch ex As Exception
         End Try
-        For Each _chromedriverInstance As Process In Process.GetProcessesByName("chromedriver")
-            Try
-                _chromedriverInstance.Kill()
-            Catch ec As Exception
-            End Try
-        Next
         Try
             Me.driver.Close()
         Catch ec As Exception
@@ -97,6 +91,12 @@ Public Class DriverForAutomation
             Me.driver.Quit()
         Catch ec As Exception
         End Try
+        For Each _chromedriverInstance As Process In Process.GetProcessesByName("chromedriver")
+            Try
+                _chromedriverInstance.Kill()
+            Catch ec As Exception
+            End Try
+        Next
         Try
             Me.services.Dispose()
         Catch ec As Exception
@@ -133,13 +133,13 @@ Public Class DriverForAutomation
         On Error Resume Next
         Dim mElement As IWebElement = Me.driver.FindElement(By.Id(ElementName))
         ' A found element with empty visible text counts as absent.
-        If mElement.Text <> "" Then Return True
+        If mElement IsNot Nothing AndAlso mElement.Text <> "" Then Return True
         Return False
     End Function
     Public Function CheckForControl(ElementName As String) As Boolean
         On Error Resume Next
         Dim mElement As IWebElement = Me.driver.FindElement(By.CssSelector(ElementName))
-        If mElement.Text <> "" Then Return True
+        If mElement IsNot Nothing AndAlso mElement.Text <> "" Then Return True
         Return False
     End Function
     Public Function ClickElementFromMulti(ElementName As String, Value2Check As String) As Integer
@@ -156,8 +156,8 @@ Public Class DriverForAutomation
     End Function
     Public Function ClickElementFromMultiContains(ElementName As String, Value2Check As String) As Integer
         On Error Resume Next
-        ' Looks up links by their exact link text and clicks the first one, ignoring ElementName.
-        Dim ListOfItems = driver.FindElements(By.LinkText(Value2Check))
+        ' Clicks the first element matching ElementName whose text contains Value2Check.
+        Dim ListOfItems = driver.FindElements(By.CssSelector(ElementName))
         For Each item In ListOfItems
             If item.Text.Contains(Value2Check) Then
                 item.Click()
@@ -289,14 +289,13 @@ Public Class DriverForAutomation
     Public Function PerformButtonClickById(ElementName As String) As Integer
         On Error Resume Next
         Dim WebElement As IWebElement = Me.driver.FindElement(By.Id(ElementName))
-        ' Submit sends the enclosing form instead of clicking the element itself.
-        WebElement.Submit()
+        WebElement.Click()
         Return 0
     End Function
     Public Function PerformButtonClickByName(ElementName As String) As Integer
         On Error Resume Next
         Dim WebElement As IWebElement = Me.driver.FindElement(By.Name(ElementName))
-        WebElement.submit()
+        WebElement.Click()
         Return 0
     End Function
     Public Function Navigate(Url As String) As Integer
@@ -325,16 +324,16 @@ Public Class DriverForAutomation
 
     ''' <summary>
     ''' Nothing here is caught, so any failure reaches the caller. The driver processes are killed
-    ''' before Close and Quit are sent.
+    ''' after Close and Quit are sent.
     ''' </summary>
     Public Sub QuitForDriver()
-        For Each _chromedriverInstance As Process In Process.GetProcessesByName("chromedriver")
-            _chromedriverInstance.Kill()
-        Next
         If Not Me.driver Is Nothing Then
             Me.driver.Close()
             Me.driver.Quit()
         End If
+        For Each _chromedriverInstance As Process In Process.GetProcessesByName("chromedriver")
+            _chromedriverInstance.Kill()
+        Next
     End Sub
 
     Public Function ClickOnCssClassLink(CssClass As String) As Integer
@@ -360,7 +359,7 @@ Public Class DriverForAutomation
     Public Function GetHtmlDocumentByxPath(Element As String) As List(Of IWebElement)
         On Error Resume Next
         Dim listOfdocuments As IList(Of IWebElement) = Me.driver.FindElements(By.XPath(Element))
-        Return listOfdocuments
+        Return listOfdocuments.ToList()
     End Function
     Public Function GetHtmlDocumentFromMulti(WELEMENT As IWebElement) As String
         If WELEMENT IsNot Nothing Then
@@ -395,7 +394,7 @@ Public Class DriverForAutomation
     Public Function GetInnerTextbyId(ElementId As String) As String
         Dim mElement As IWebElement = Me.driver.FindElement(By.Id(ElementId))
         If Not mElement Is Nothing Then
-            Return mElement.GetAttribute("Innertext")
+            Return mElement.GetAttribute("innerText")
         End If
         Return ""
     End Function
@@ -446,12 +445,6 @@ Public Class DriverForAutomation
             DeleteScopeDirectory()
         Catch ex As Exception
         End Try
-        For Each _chromedriverInstance As Process In Process.GetProcessesByName("chromedriver")
-            Try
-                _chromedriverInstance.Kill()
-            Catch ec As Exception
-            End Try
-        Next
         Try
             If Me.driver IsNot Nothing Then
                 Me.driver.Close()
@@ -464,6 +457,12 @@ Public Class DriverForAutomation
             End If
         Catch ec As Exception
         End Try
+        For Each _chromedriverInstance As Process In Process.GetProcessesByName("chromedriver")
+            Try
+                _chromedriverInstance.Kill()
+            Catch ec As Exception
+            End Try
+        Next
         Try
             If Me.services IsNot Nothing Then
                 Me.services.Dispose()

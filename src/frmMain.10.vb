@@ -57,6 +57,7 @@ Partial Public Class frmMain
 L0:
         Exit Function
 L1:
+        If srFile IsNot Nothing Then srFile.Close()
         MsgBox("Error at LoadTextFile  " & Err.Description)
         Resume L0
     End Function
@@ -77,6 +78,8 @@ L1:
             Dim bytes = client.OpenRead(updpath)
             Dim reader As New StreamReader(bytes)
             Dim obj As APIResp = JsonConvert.DeserializeObject(Of APIResp)(reader.ReadToEnd())
+            reader.Close()
+            client.Dispose()
             Dim data As DownloadProductLink = Nothing
             Dim updetails As UpdateDetsils = Nothing
 
@@ -291,9 +294,11 @@ L1:
             ' The value is keyed by this process's executable name under HKCU, so renaming the
             ' executable loses the setting.
             regKey.SetValue(System.Diagnostics.Process.GetCurrentProcess().ProcessName & ".exe", BrowserEmulationValue)
+            regKey.Close()
 
         Catch exp As Exception
             MessageBox.Show(exp.Message)
+            Throw
         End Try
     End Sub
 

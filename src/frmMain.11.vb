@@ -343,12 +343,12 @@ Partial Public Class frmMain
                                     ' That lands in the error handler and leaves the outputs as
                                     ' set so far.
                                     If blnTCS = True And Convert.ToInt32(strFY.Substring(0, 4)) < 2025 Then
-                                        int1PerctIntDedToChallan = int1PerctIntChallToPayment
+                                        int1andHalfPerctIntMon = int1andHalfPerctIntMon + int1PerctIntChallToPayment
                                         dblInterest = dblInterest + (int1PerctIntChallToPayment * dblTDSAmt * (1 / 100))
                                         dbl1andHalfInterest = int1PerctIntChallToPayment * dblTDSAmt * (1 / 100)
                                     Else
 
-                                        int1PerctIntDedToChallan = int1PerctIntChallToPayment
+                                        int1andHalfPerctIntMon = int1andHalfPerctIntMon + int1PerctIntChallToPayment
                                         dblInterest = dblInterest + (int1PerctIntChallToPayment * dblTDSAmt * (1.5 / 100))
                                         dbl1andHalfInterest = int1PerctIntChallToPayment * dblTDSAmt * (1.5 / 100)
 
@@ -636,8 +636,8 @@ Partial Public Class frmMain
                                 Else
                                     If blnTCS = True And Convert.ToInt32(strFY.Substring(0, 4)) < 2025 Then
                                         int1andHalfPerctIntMon = int1andHalfPerctIntMon + int1PerctIntChallToPayment
-                                        dblInterest = dblInterest + (int1PerctIntChallToPayment * dblTDSAmt * (0.75 / 100))
-                                        dbl1andHalfInterest = int1PerctIntChallToPayment * dblTDSAmt * (0.75 / 100)
+                                        dblInterest = dblInterest + (int1PerctIntChallToPayment * dblTDSAmt * (1 / 100))
+                                        dbl1andHalfInterest = int1PerctIntChallToPayment * dblTDSAmt * (1 / 100)
                                     Else
                                         int1andHalfPerctIntMon = int1andHalfPerctIntMon + int1PerctIntChallToPayment
                                         dblInterest = dblInterest + (int1PerctIntChallToPayment * dblTDSAmt * (1.5 / 100))
@@ -690,7 +690,7 @@ Partial Public Class frmMain
                             ElseIf intChallanMonth < intPaymentMonthLastFY + 1 Then
                                 If intMonths > 1 Then
                                     If Val(strChallanYear) > CDbl(strPaymentDateYear) Then
-                                        int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strChallanYear) - Val(strPaymentDateYear)) - (intPaymentMonthLastFY + 1)
+                                        int1PerctIntChallToPayment = intChallanMonth + 12 * (Val(strChallanYear) - Val(strPaymentDateYear)) - (intPaymentMonthLastFY + 1) + 1
                                     Else
                                         int1PerctIntChallToPayment = intChallanMonth - (intPaymentMonthLastFY + 1)
                                     End If
@@ -768,8 +768,8 @@ Partial Public Class frmMain
                 ' due month. Example: due in April and challan in July gives 7 − 4 = 3.
                 intPaymentMonthLastFY = Month(dtChallanDate)
                 If dtChallanDate > dtDueDT Then
-                    If Val(strPaymentDateYear) > Val(strChallanYear) Then
-                        int1PerctIntChallToPayment = intPaymentMonthLastFY + 12 * (Val(strPaymentDateYear) - Val(strChallanYear)) - intPaymentMonth
+                    If Val(strChallanYear) > Val(strPaymentDateYear) Then
+                        int1PerctIntChallToPayment = intPaymentMonthLastFY + 12 * (Val(strChallanYear) - Val(strPaymentDateYear)) - intPaymentMonth
                     Else
                         int1PerctIntChallToPayment = intPaymentMonthLastFY - intPaymentMonth
                     End If
@@ -794,14 +794,14 @@ Partial Public Class frmMain
                     ' payment in May, challan on the 20th of August and deduction on the 10th
                     ' gives 8 − 6 + 1 = 3. A challan on or before the 10th gives 2.
                     If intMonths > intDeductionDay Then
-                        If Val(strPaymentDateYear) > Val(strChallanYear) Then
-                            int1PerctIntChallToPayment = intPaymentMonthLastFY + 12 * (Val(strPaymentDateYear) - Val(strChallanYear)) - intPaymentMonth + 1
+                        If Val(strChallanYear) > Val(strPaymentDateYear) Then
+                            int1PerctIntChallToPayment = intPaymentMonthLastFY + 12 * (Val(strChallanYear) - Val(strPaymentDateYear)) - intPaymentMonth + 1
                         Else
                             int1PerctIntChallToPayment = intPaymentMonthLastFY - intPaymentMonth + 1
                         End If
                     Else
-                        If Val(strPaymentDateYear) > Val(strChallanYear) Then
-                            int1PerctIntChallToPayment = intPaymentMonthLastFY + 12 * (Val(strPaymentDateYear) - Val(strChallanYear)) - intPaymentMonth
+                        If Val(strChallanYear) > Val(strPaymentDateYear) Then
+                            int1PerctIntChallToPayment = intPaymentMonthLastFY + 12 * (Val(strChallanYear) - Val(strPaymentDateYear)) - intPaymentMonth
                         Else
                             int1PerctIntChallToPayment = intPaymentMonthLastFY - intPaymentMonth
                         End If

@@ -455,7 +455,7 @@ Partial Public Class frmMain
                             ElseIf intChallanMonth < intPrevMonthLastDate_Month + 1 Then
                                 If intChallanDay > 1 Then
                                     If Val(strChallanYear) > l_intPrevMonthLastDate_Year Then
-                                        in1And1andHalfPerctDelayAmt = intChallanMonth + (12 * (Val(strChallanYear) - Val(l_intPrevMonthLastDate_Year))) - (intPrevMonthLastDate_Month + 1)
+                                        in1And1andHalfPerctDelayAmt = intChallanMonth + (12 * (Val(strChallanYear) - Val(l_intPrevMonthLastDate_Year))) - (intPrevMonthLastDate_Month + 1) + 1
                                     Else
                                         in1And1andHalfPerctDelayAmt = intChallanMonth - (intPrevMonthLastDate_Month + 1)
                                     End If

@@ -419,9 +419,8 @@ L1:
 
         dlgBrowse.Filter = "Challan File - CSI (*.csi)|*.csi"
         dlgBrowse.FilterIndex = 0
-        ' If the dialog is cancelled, FileName is empty and the path is cleared. This does not
-        ' uncheck short payment.
-        dlgBrowse.ShowDialog()
+        ' Cancel keeps the path chosen before.
+        If dlgBrowse.ShowDialog() = Windows.Forms.DialogResult.Cancel Then GoTo L0
         txtCSIFilePath.Text = dlgBrowse.FileName
         dlgBrowse.Dispose()
 
@@ -503,8 +502,9 @@ L1:
 
     Private Sub LoginToTracesChrome()
         Try
-            ' Because the field is cleared first, the check below always creates a new driver on
-            ' each call.
+            ' The earlier session is closed and the field cleared first, so the check below always
+            ' creates a new driver on each call.
+            driver.DisposeForDriver()
             driver = Nothing
         Catch ex As Exception
 

@@ -126,10 +126,11 @@ err_LoginTOTraces:
 
         On Error Resume Next
         Me.Cursor = Cursors.WaitCursor
-        While WebBrowser1.Busy = True
+        ' A browser that fails while being asked (closed by the user) ends the wait.
+        While Err.Number = 0 AndAlso WebBrowser1.Busy = True
             Application.DoEvents()
         End While
-        While WebBrowser1.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE
+        While Err.Number = 0 AndAlso WebBrowser1.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE
             Application.DoEvents()
         End While
 
@@ -245,7 +246,9 @@ err_LoginTOTraces:
         End If
         driver.PerformRadioClickById("clickGo1")
 
-        While driver.CheckForControlByXpath("//*[@id='name']") = False
+        ' A result page without the name element (captcha error, invalid PAN) is read after 30 seconds.
+        Dim dtWaitUntil As Date = Now.AddSeconds(30)
+        While driver.CheckForControlByXpath("//*[@id='name']") = False And Now < dtWaitUntil
             If driver.CheckForControlByXpath("//*[@id='name']") = True Then
                 Exit While
             End If
@@ -273,7 +276,7 @@ err_LoginTOTraces:
             If strCaptchaError.Contains("Inoperative") = True Then
                 scurStatus = UCase("Inoperative")
             Else
-                scurStatus = strCaptchaError.Replace("Status ", "").Substring(0, strCaptchaError.IndexOf("Name"))
+                scurStatus = strCaptchaError.Replace("Status ", "").Substring(0, strCaptchaError.Replace("Status ", "").IndexOf("Name"))
             End If
         End If
         If Not String.IsNullOrEmpty(scurStatus) = True Then
@@ -372,11 +375,28 @@ err_LoginTOTraces:
             End If
             My.Computer.FileSystem.RenameFile(Application.StartupPath & "\chromedriver.exe", "chromedriverOld.exe")
 
-            Dim WebClient As New WebClient
-            WebClient.DownloadFile(My.Settings.ChromeDriverUrl, Application.StartupPath & "\chromedriver.exe")
+            Using WebClient As New WebClient
+                Try
+                    WebClient.DownloadFile(My.Settings.ChromeDriverUrl, Application.StartupPath & "\chromedriver.exe")
+                Catch ex As Exception
+                    ' A failed download puts the old driver back.
+                    File.Delete(Application.StartupPath & "\chromedriver.exe")
+                    My.Computer.FileSystem.RenameFile(Application.StartupPath & "\chromedriverOld.exe", "chromedriver.exe")
+                    Me.Cursor = Cursors.Default
+                    MessageBox.Show(ex.Message)
+                    Exit Sub
+                End Try
+            End Using
         Else
-            Dim WebClient As New WebClient
-            WebClient.DownloadFile(My.Settings.ChromeDriverUrl, Application.StartupPath & "\chromedriver.exe")
+            Using WebClient As New WebClient
+                Try
+                    WebClient.DownloadFile(My.Settings.ChromeDriverUrl, Application.StartupPath & "\chromedriver.exe")
+                Catch ex As Exception
+                    Me.Cursor = Cursors.Default
+                    MessageBox.Show(ex.Message)
+                    Exit Sub
+                End Try
+            End Using
         End If
         Me.Cursor = Cursors.Default
         MessageBox.Show("Chrome Driver Update Successfully.")

@@ -16,13 +16,13 @@ Partial Public Class frmMain
 
     Private Sub LinkLabel4_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel4.LinkClicked
         Try
-            ' Any error from IESettingForCaptcha is swallowed, so the success message below shows
-            ' in every case.
+            ' IESettingForCaptcha shows its own error and passes it on, so the success message
+            ' shows only when the setting was made.
             IESettingForCaptcha()
+            MessageBox.Show("Setting Done Successfully")
         Catch ex As Exception
 
         End Try
-        MessageBox.Show("Setting Done Successfully")
     End Sub
     Private Sub frmMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
@@ -64,6 +64,7 @@ Partial Public Class frmMain
                 dtPANMaster = New DataTable
                 dsPANMaster.ReadXml(strFileName)
                 dtPANMaster = dsPANMaster.Tables("PANMAster")
+                If IsNothing(dtPANMaster) Then CreateValidPANMAster()
                 Dim dc As New DataColumn("Status")
                 If Not IsNothing(dtPANMaster) And Not dtPANMaster.Columns.Contains("Status") Then
                     dtPANMaster.Columns.Add(dc)
@@ -380,6 +381,7 @@ Partial Public Class frmMain
                     dtPANMaster = New DataTable
                     dsPANMaster.ReadXml(strFileName)
                     dtPANMaster = dsPANMaster.Tables("PANMAster")
+                    If IsNothing(dtPANMaster) Then CreateValidPANMAster()
                     Dim dc As New DataColumn("Status")
                     If Not IsNothing(dtPANMaster) And Not dtPANMaster.Columns.Contains("Status") Then
                         dtPANMaster.Columns.Add(dc)
@@ -399,6 +401,7 @@ Partial Public Class frmMain
                     dtInvalidPANMaster = New DataTable
                     dsInvalidPANMaster.ReadXml(strFileName)
                     dtInvalidPANMaster = dsInvalidPANMaster.Tables("InvalidPANMaster")
+                    If IsNothing(dtInvalidPANMaster) Then CreateInvalidValidPANMAster()
                     Dim dc As New DataColumn("Status")
                     If Not IsNothing(dtInvalidPANMaster) And Not dtInvalidPANMaster.Columns.Contains("Status") Then
                         dtInvalidPANMaster.Columns.Add(dc)

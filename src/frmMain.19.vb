@@ -66,15 +66,15 @@ Partial Public Class frmMain
             Await Task.Delay(50)
             SendKeys.SendWait("{TAB}")
             Await Task.Delay(50)
-            ' SendKeys treats + ^ % ~ ( ) { } [ ] as commands, so values are typed as given only
-            ' if they contain none of these.
+            ' SendKeys treats + ^ % ~ ( ) { } [ ] as commands, so the password's are put in braces
+            ' to be typed as given; a TAN holds none of these.
             SendKeys.SendWait(txtTAN.Text)
             Await Task.Delay(1000)
             SendKeys.SendWait("{TAB}")
             Await Task.Delay(100)
             SendKeys.SendWait("{TAB}")
             Await Task.Delay(100)
-            SendKeys.SendWait(txtPassword.Text)
+            SendKeys.SendWait(System.Text.RegularExpressions.Regex.Replace(txtPassword.Text, "[+^%~(){}\[\]]", "{$0}"))
 
             ' Exits on the dashboard URL, an empty URL, or the stop flag.
             While (Not String.IsNullOrEmpty(driver.Url()) And driver.Url() <> My.Settings.TracesPortalUrl & "/auth/deductor-dashboard/deductorDashboard" And Not TPDNF.blnStop And Not IsNothing(driver))

@@ -25,8 +25,9 @@ Partial Public Class frmMain
             dsPANMaster = New DataSet
             dtPANMaster = New DataTable
             dsPANMaster.ReadXml(fileFull)
-            ' If the XML holds no table with this exact name, the table variable is Nothing.
+            ' If the XML holds no table with this name, an empty master is made instead.
             dtPANMaster = dsPANMaster.Tables("PANMaster")
+            If IsNothing(dtPANMaster) Then CreateValidPANMAster()
             ' Create new column and add it to the DataTable.
             Dim col As DataColumn
             col = New DataColumn("Status")
@@ -51,6 +52,7 @@ Partial Public Class frmMain
             dtInvalidPANMaster = New DataTable
             dsInvalidPANMaster.ReadXml(fileFull)
             dtInvalidPANMaster = dsInvalidPANMaster.Tables("InvalidPANMaster")
+            If IsNothing(dtInvalidPANMaster) Then CreateInvalidValidPANMAster()
             ' Create new column and add it to the DataTable.
             Dim col As DataColumn
             col = New DataColumn("Status")
@@ -279,7 +281,7 @@ Partial Public Class frmMain
                         ' C86 is added when the invalid master status is INOPERATIVE.
                         dtFile.Select("C2='DD'")(intRows)("C61") = 1
                     Else
-                        InvalidPANList.Add(strPAN)
+                        If InvalidPANList.Contains(Trim(strPAN)) = False Then InvalidPANList.Add(strPAN)
                         dtFile.Select("C2='DD'")(intRows)("C62") = 1
                         If Not String.IsNullOrEmpty(strStatus) And strStatus.ToUpper = "INOPERATIVE" Then
                             dtFile.Select("C2='DD'")(intRows)("C86") = 1
@@ -499,7 +501,7 @@ Partial Public Class frmMain
                         lblStatus.Text = "Please wait : Processing Challan Mismatch for Challan  " & (intRows + 1) & " / " & Val(dtFile.Select("C2='CD'").Length).ToString
                         Dim strBSR As String = IIf(IsDBNull(dtFile.Select("C2='CD'")(intRows)("C16")), "", dtFile.Select("C2='CD'")(intRows)("C16"))
                         Dim strDeductionDate As String = IIf(IsDBNull(dtFile.Select("C2='CD'")(intRows)("C12")), "", dtFile.Select("C2='CD'")(intRows)("C12"))
-                        Dim strPaymentDate As String = IIf(IsDBNull(dtFile.Select("C2='CD'")(intRows)("C16")), "", dtFile.Select("C2='CD'")(intRows)("C18"))
+                        Dim strPaymentDate As String = IIf(IsDBNull(dtFile.Select("C2='CD'")(intRows)("C18")), "", dtFile.Select("C2='CD'")(intRows)("C18"))
                         Dim dblPaidAmount As Double = Val((IIf(IsDBNull(dtFile.Select("C2='CD'")(intRows)("C27")), "", dtFile.Select("C2='CD'")(intRows)("C27"))))
                         'Source is what we get from challan file (CSI File)
                         Dim blnSource As Boolean = objsystem.CheckChallan(strFileTAN, txtCSIFilePath.Text, strBSR, strPaymentDate, strDeductionDate, dblPaidAmount)
@@ -555,12 +557,14 @@ Partial Public Class frmMain
                             End If
                         End If
                     End If
-                    ' Unlike the deductee loop, this count also includes the PANAPPLIED,
-                    ' PANINVALID and PANNOTAVBL values.
+                    ' As in the deductee loop, the count leaves out PANAPPLIED, PANINVALID and
+                    ' PANNOTAVBL.
                     If blnValid = False Then
                         If chkPANVerification.Checked = True Then
-                            lblInvalidPANCount.Text = Val(lblInvalidPANCount.Text) + 1
-                            lblInvalidPANCount.ForeColor = Color.Red
+                            If Not (strPAN = "PANAPPLIED" Or strPAN = "PANINVALID" Or strPAN = "PANNOTAVBL") Then
+                                lblInvalidPANCount.Text = Val(lblInvalidPANCount.Text) + 1
+                                lblInvalidPANCount.ForeColor = Color.Red
+                            End If
                             If Val(dtPANMaster.Select("PAN='" & strPAN & "'").Length) > 0 Then
                                 If Not String.IsNullOrEmpty(strStatus) And strStatus.ToUpper = "INVALID" Then
                                     ' A master row whose status is INVALID is removed here, so the
@@ -672,7 +676,7 @@ Partial Public Class frmMain
                         Else
                             dblSD87A = 0
                         End If
-                    ElseIf blnOldRegime = True And Strings.Right(strFY, 4) >= "2023" Then
+                    ElseIf blnOldRegime = True And Strings.Right(strFY, 4) >= "2024" Then
                         If dblSD89 <= 700000 Then
                             dblSD87A = IIf(dblSDIndividualTax > 25000, 25000, dblSDIndividualTax)
                         ElseIf dblSDIndividualTax >= 25000 And dblSD89 > 700000 Then

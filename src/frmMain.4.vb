@@ -71,6 +71,7 @@ Partial Public Class frmMain
             dtPANMaster = New DataTable
             dsPANMaster.ReadXml(xmlPath)
             dtPANMaster = dsPANMaster.Tables("PANMAster")
+            If IsNothing(dtPANMaster) Then CreateValidPANMAster()
             Dim ColStatus As New DataColumn("Status")
             If Not IsNothing(dtPANMaster) And Not dtPANMaster.Columns.Contains("Status") Then
                 dtPANMaster.Columns.Add(ColStatus)
@@ -260,7 +261,7 @@ Partial Public Class frmMain
             End If
         End If
         If blnStop = True Then
-
+            Me.Cursor = Cursors.Default
             Exit Sub
         End If
 
@@ -294,10 +295,11 @@ Partial Public Class frmMain
                 End If
 
 
-                ' Both halves of the Or run the same cached-status lookup. A PAN cached as VALID,
-                ' ACTIVE or VALID AND OPERATIVE is accepted without a portal query, and PANStatus
-                ' is cleared so the master update at the end of the loop body is skipped.
-                If Val(dtPANMaster.Select("PAN='" & strPAN & "'" & " And (Status = 'VALID' Or Status='ACTIVE' Or Status ='VALID AND OPERATIVE')").Length) > 0 And chkRecheckAlreadyVerifiedPAN.Checked = False Or Val(dtPANMaster.Select("PAN='" & strPAN & "'" & " And (Status = 'VALID' Or Status='ACTIVE' Or Status ='VALID AND OPERATIVE')").Length) > 0 And chkRecheckAlreadyVerifiedPAN.Checked = True Then
+                ' With recheck off, a PAN cached as VALID, ACTIVE or VALID AND OPERATIVE is accepted
+                ' without a portal query; with recheck on, ACTIVE is left out, so those PANs are
+                ' queried again. PANStatus is cleared so the master update at the end of the loop
+                ' body is skipped.
+                If Val(dtPANMaster.Select("PAN='" & strPAN & "'" & " And (Status = 'VALID' Or Status='ACTIVE' Or Status ='VALID AND OPERATIVE')").Length) > 0 And chkRecheckAlreadyVerifiedPAN.Checked = False Or Val(dtPANMaster.Select("PAN='" & strPAN & "'" & " And (Status = 'VALID' Or Status ='VALID AND OPERATIVE')").Length) > 0 And chkRecheckAlreadyVerifiedPAN.Checked = True Then
 
                     blnFound = True
                     PANStatus = ""
@@ -489,6 +491,7 @@ Partial Public Class frmMain
 
                                 ' The captcha is left to the user, who starts processing again
                                 ' after logging in.
+                                Me.Cursor = Cursors.Default
                                 Exit Sub
                             End If
 
@@ -882,7 +885,7 @@ Partial Public Class frmMain
                         lblPANCount.Text = Val(lblPANCount.Text) + 1
                     End If
 
-                    If Val(dtPANMaster.Select("PAN='" & strPANValue & "'" & "And (Status = 'VALID' Or Status='ACTIVE' Or Status ='VALID AND OPERATIVE')").Length) > 0 And chkRecheckAlreadyVerifiedPAN.Checked = False Or Val(dtPANMaster.Select("PAN='" & strPANValue & "' And (Status = 'VALID' Or Status='ACTIVE' Or Status ='VALID AND OPERATIVE')").Length) > 0 And chkRecheckAlreadyVerifiedPAN.Checked = True Then
+                    If Val(dtPANMaster.Select("PAN='" & strPANValue & "'" & "And (Status = 'VALID' Or Status='ACTIVE' Or Status ='VALID AND OPERATIVE')").Length) > 0 And chkRecheckAlreadyVerifiedPAN.Checked = False Or Val(dtPANMaster.Select("PAN='" & strPANValue & "' And (Status = 'VALID' Or Status ='VALID AND OPERATIVE')").Length) > 0 And chkRecheckAlreadyVerifiedPAN.Checked = True Then
 
                         blnPANFound = True
                         PANStatus = ""
@@ -1076,8 +1079,10 @@ Partial Public Class frmMain
                     Else
 
                         If chkPANVerification.Checked = True Then
-                            lblInvalidPANCount.Text = Val(lblInvalidPANCount.Text) + 1
-                            lblInvalidPANCount.ForeColor = Color.Red
+                            If Not (strPANValue = "PANAPPLIED" Or strPANValue = "PANINVALID" Or strPANValue = "PANNOTAVBL") Then
+                                lblInvalidPANCount.Text = Val(lblInvalidPANCount.Text) + 1
+                                lblInvalidPANCount.ForeColor = Color.Red
+                            End If
                             If Val(dtPANMaster.Select("PAN='" & strPANValue & "'").Length) > 0 Then
                                 If Not String.IsNullOrEmpty(PANStatus) And PANStatus.ToUpper = "INVALID" Then
                                     dtPANMaster.Rows.Remove(dtPANMaster.Select("PAN='" & strPANValue & "'")(0))
@@ -1222,7 +1227,7 @@ Partial Public Class frmMain
                         Else
                             dblMarginalRelief = 0
                         End If
-                    ElseIf blnNewTaxRegimeOptStatus = True And Microsoft.VisualBasic.Right(strFY, 4) >= "2023" Then
+                    ElseIf blnNewTaxRegimeOptStatus = True And Microsoft.VisualBasic.Right(strFY, 4) >= "2024" Then
                         If dblTdsDeducted <= 700000 Then
                             dblMarginalRelief = IIf(dblIncomeTax > 25000, 25000, dblIncomeTax)
 

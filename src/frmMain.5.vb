@@ -26,6 +26,7 @@ Partial Public Class frmMain
         If Dir(Application.StartupPath & "\PANMAster.xml") <> "" Then
             ' dtPANMaster must exist before the loops, which query it for every deductee.
             Dim file As String = Application.StartupPath & "\PANMAster.xml" : dsPANMaster = New DataSet : dtPANMaster = New DataTable : dsPANMaster.ReadXml(file) : dtPANMaster = dsPANMaster.Tables("PANMAster")
+            If IsNothing(dtPANMaster) Then CreateValidPANMAster()
         Else
             CreateValidPANMAster()
         End If
@@ -489,7 +490,7 @@ Partial Public Class frmMain
                     strCalcOrCetifNo = IIf(IsDBNull(dtFile.Select("C2='CD'")(struction).Item("C12")) = True, "", dtFile.Select("C2='CD'")(struction).Item("C12"))
                     ' A challan that CheckChallan does not accept against the CSI file gets C63 =
                     ' 1.
-                    strTDSDedDate = IIf(IsDBNull(dtFile.Select("C2='CD'")(struction).Item("C16")) = True, "", dtFile.Select("C2='CD'")(struction).Item("C18"))
+                    strTDSDedDate = IIf(IsDBNull(dtFile.Select("C2='CD'")(struction).Item("C18")) = True, "", dtFile.Select("C2='CD'")(struction).Item("C18"))
                     dblShtPay1 = Val(IIf(IsDBNull(dtFile.Select("C2='CD'")(struction).Item("C27")) = True, "", dtFile.Select("C2='CD'")(struction).Item("C27")))
                     If objSystemTPTD.CheckChallan(strFileTAN, txtCSIFilePath.Text, strChallanNo, strTDSDedDate, strCalcOrCetifNo, dblShtPay1) = False Then
                         lblInvalidShortPaymentCount.Text = Val(lblInvalidShortPaymentCount.Text) + 1
@@ -547,7 +548,7 @@ Partial Public Class frmMain
                         End If
                     End If
                 Else
-                    If chkPANVerification.Checked = True Then
+                    If chkPANVerification.Checked = True And strDeducteePAN <> "PANAPPLIED" And strDeducteePAN <> "PANINVALID" And strDeducteePAN <> "PANNOTAVBL" Then
                         lblInvalidPANCount.Text = Val(lblInvalidPANCount.Text) + 1
                         lblInvalidPANCount.ForeColor = Color.Red
                     End If
@@ -654,7 +655,7 @@ Partial Public Class frmMain
                             dblRebate87A = 0
                         End If
                     End If
-                ElseIf blnS115BAC = True And Mid(strFY, 6, 4) >= "2023" Then
+                ElseIf blnS115BAC = True And Mid(strFY, 6, 4) >= "2024" Then
                     If dblTotSal <= 700000 Then
                         If dblIncomeTax > 25000 Then ' Calculate 87A
                             dblRebate87A = 25000

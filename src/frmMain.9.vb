@@ -161,6 +161,11 @@ Partial Public Class frmMain
                             dblRate = 0
                         ElseIf dblAmtPay > 10000 And dblAmtPay <= 10000000 Then
                             dblRate = 31.2
+                            ' From 2019-2020, payees other than companies, firms, trusts and
+                            ' associations of persons pay 31.2 × 110 / 100 above 5000000.
+                            If strFY >= "2019-2020" And dblAmtPay > 5000000 And InStr("CFTA", Mid(strPAN, 4, 1)) = 0 Then
+                                dblRate = 31.2 * 110 / 100
+                            End If
                         Else
                             ' Worked example for a company: 31.2 × 105 / 100 = 32.76 above
                             ' 100000000. The next band uses 102.5, giving 31.98.
@@ -209,25 +214,9 @@ Partial Public Class frmMain
                                 End If
                             Else
                                 ' This band holds amounts of 10000 or less, including zero and
-                                ' negative values. Companies, firms, trusts and associations of
-                                ' persons get 0. Other payees get 31.2 from 2019-2020 and 0
-                                ' before.
-                                If Mid(strPAN, 4, 1) = "C" Then
-                                    dblRate = 0
-                                ElseIf strPAN.Substring(3, 1) = "F" Or strPAN.Substring(3, 1) = "T" Or strPAN.Substring(3, 1) = "A" Then
-                                    dblRate = 0
-                                Else
-                                    If strFY >= "2019-2020" Then
-                                        If dblAmtPay > 5000000 Then
-                                            dblRate = 31.2 * 110 / 100
-                                        Else
-                                            dblRate = 31.2
-                                        End If
-                                    Else
-                                        dblRate = 0
-                                    End If
-
-                                End If
+                                ' negative values, which are under the threshold: every payee
+                                ' gets 0.
+                                dblRate = 0
                             End If
 
                         End If
@@ -935,7 +924,7 @@ Partial Public Class frmMain
                 Case "94N"
                     dblRate = 2
                 ' Every amount up to 10000000, including zero, gets 2. Only larger amounts get 5.
-                Case "94NF"
+                Case "94NF", "4NF"
                     If dblAmtPay > 10000000 Then
                         dblRate = 5
                     Else

@@ -105,9 +105,8 @@ Partial Public Class frmMain
         Dim dlg As New OpenFileDialog
         dlg.Filter = ("Text File (*.txt)|*.txt")
         dlg.FilterIndex = 0
-        ' The dialog result is not checked. The path box takes whatever FileName holds when the
-        ' dialog closes.
-        dlg.ShowDialog()
+        ' Cancel keeps the file chosen before and its verification.
+        If dlg.ShowDialog() = Windows.Forms.DialogResult.Cancel Then GoTo L0
 
         txtTextFilePath.Text = dlg.FileName
         ' Only verification is enabled here. Start, stop and report stay disabled until

@@ -141,13 +141,11 @@ Public Class frmReport
         odt.FilterIndex = 1
         If odt.ShowDialog() = Windows.Forms.DialogResult.Cancel Then GoTo Last
         SaveFile = odt.FileName
-        ' Only the text before the first dot is kept. For example, "Q1.2020.xls" becomes "Q1", and
-        ' the output is written as "Q1.xls".
+        ' Only the extension is dropped. For example, "Q1.2020.xls" gives "Q1.2020", and the output
+        ' is written as "Q1.2020.xls".
         If Trim(SaveFile) <> "" Then
-            Dim strFile() As String
             SaveFile = My.Computer.FileSystem.GetName(SaveFile)
-            strFile = Split(SaveFile, ".")
-            FileName1 = strFile(0)
+            FileName1 = IO.Path.GetFileNameWithoutExtension(SaveFile)
         End If
 
         ' Row numbers are left out of the export. The row header also stays hidden on screen
@@ -218,15 +216,16 @@ L1:
         ie.Navigate("https://tin.tin.nsdl.com/oltas/index.html")
         ' The page must finish loading before Document is read. DoEvents keeps this form
         ' responsive while waiting.
-        While ie.Busy = True
+        ' A browser closed by the user fails when asked, which ends the wait.
+        While Err.Number = 0 AndAlso ie.Busy = True
             Application.DoEvents()
         End While
-        While ie.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE
+        While Err.Number = 0 AndAlso ie.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE
             Application.DoEvents()
         End While
         ' Under Resume Next, a missing form or button is skipped without any message.
         ie.Document.Forms("form1").elements("submit").click()
-        While ie.Busy = True
+        While Err.Number = 0 AndAlso ie.Busy = True
             Application.DoEvents()
         End While
     End Sub

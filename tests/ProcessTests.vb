@@ -106,6 +106,12 @@ Public Class ProcessTests
                                  main.btnUploadPANVerificationFile.Enabled AndAlso main.btnImportPANVerificationFile.Enabled))
             Assert.Equal("VELTE TRADERS PVT LTD", OnUI(Function() main.cboDeductor.Text))
             Assert.Equal("MUMA12345B", OnUI(Function() main.txtTAN.Text))
+            ' Cancelling a second Browse keeps the file and its verification.
+            done = Click(main, "btnBrowseTextFile")
+            AnswerFileDialog(Function(proposed) Nothing)
+            WaitUntil(done)
+            Assert.Equal(path, OnUI(Function() main.txtTextFilePath.Text))
+            Assert.True(OnUI(Function() main.btnStartProcessing.Enabled))
         Finally
             OnUI(Sub()
                      main.cboDeductor.Items.RemoveAt(main.cboDeductor.Items.Count - 1)
@@ -131,6 +137,10 @@ Public Class ProcessTests
         WaitUntil(done)
         Assert.Equal(CSIFile, OnUI(Function() main.txtCSIFilePath.Text))
         Assert.True(OnUI(Function() main.chkShortPayment.Checked))
+        done = Click(main, "btnBrowseChallanFile")
+        AnswerFileDialog(Function(proposed) Nothing)
+        WaitUntil(done)
+        Assert.Equal(CSIFile, OnUI(Function() main.txtCSIFilePath.Text))
         OnUI(Sub()
                  main.txtCSIFilePath.Text = ""
                  main.chkShortPayment.Checked = False
@@ -186,6 +196,9 @@ Public Class ProcessTests
         Assert.Equal({"", "100", "0", "0", "0", "0"}, Flags("DD", "C69"))
         Assert.Equal({"", "0", "225", "12", "30", "60"}, Flags("DD", "C70"))
         Assert.Equal({"", "07/11/2023", "07/12/2023", "07/01/2024", "07/01/2024", "07/01/2024"}, Flags("DD", "C72"))
+        ' Tax collected at source (27EQ) and deposited late pays 1% a month.
+        Process(PlaceReturn("R26Q", "^26Q^", "^27EQ^"))
+        Assert.Equal({"", "0", "150", "8", "20", "40"}, Flags("DD", "C70"))
     End Sub
 
     ' 8,000 deducted on 29/02/2024 and deposited on 10/04/2024: February to April is 3 months, or 2
@@ -204,6 +217,9 @@ Public Class ProcessTests
         Finally
             OnUI(Sub() main.chkDoNotConsiderInterestMonthInCaseOfLastDateOfMonth.Checked = False)
         End Try
+        ' March's deduction deposited in May, after its due date 30 April: April and May.
+        Process(PlaceReturn("R24Q", "^10042024^", "^15052024^"))
+        Assert.Equal({"0", "4", "2"}, Flags("DD", "C68"))
     End Sub
 
     ' The 24Q for Q4 (due 31/05/2024, filed 20/05/2024) after the late 26Q: no fee is left over.
@@ -235,6 +251,25 @@ Public Class ProcessTests
         Dim report = WaitForForm(Of VelteNo.frmReport)()
         Assert.Equal("", OnUI(Function() report.sprFees_Sheet1.Cells(0, 6).Text))
         OnUI(Sub() report.Close())
+    End Sub
+
+    ' Masters saved without their table read as empty masters: no PAN of the return is verified.
+    <Fact>
+    Public Sub MastersWithoutTheirTableReadAsEmpty()
+        For Each name In {"PANMAster.xml", "InvalidPANMaster.xml"}
+            IO.File.WriteAllText(IO.Path.Combine(Application.StartupPath, name), "<NewDataSet />")
+        Next
+        Process(PlaceReturn("R26Q"))
+        Assert.Equal({"5", "5", "1"}, {Label("lblPANCount"), Label("lblInvalidPANCount"), Label("lblNOPAN")})
+        Assert.Equal({"1", "1", "1", "1", "1", ""}, Flags("DD", "C62"))
+    End Sub
+
+    ' Under section 115BAC the rebate of FY 2022-23 is 12,500 up to 5,00,000: 6,00,000 is 22,500 tax
+    ' and 900 cess.
+    <Fact>
+    Public Sub SalaryRebateFollowsTheYear()
+        Process(PlaceReturn("R24Q", "^202425^202324^Q4^", "^202324^202223^Q4^", "^600000.00^^^^0.00^^33800.00^", "^600000.00^^^^0.00^^0.00^"))
+        Assert.Equal({"117000", "23400", "140000", "80000"}, Flags("SD", "C79"))
     End Sub
 
     ' The fee u/s 234E is 200 a day after the due date, up to the tax deducted (17,400 here).

@@ -164,7 +164,8 @@ Public Module ProgramHarness
     End Sub
 
     ''' <summary>Waits for the program's file dialog (Mono's own form), types into its file name
-    ''' box the path made from the name it proposes and presses its Open or Save button.</summary>
+    ''' box the path made from the name it proposes and presses its Open or Save button; Cancel
+    ''' when the path is Nothing.</summary>
     Public Sub AnswerFileDialog(pathFor As Func(Of String, String))
         Dim dialog As Form = Nothing
         WaitUntil(Function() OnUI(Function()
@@ -176,7 +177,7 @@ Public Module ProgramHarness
         OnUI(Sub()
                  Dim box = dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
                  box.Text = pathFor(box.Text)
-                 CType(dialog.AcceptButton, Button).PerformClick()
+                 CType(If(box.Text = "", dialog.CancelButton, dialog.AcceptButton), Button).PerformClick()
              End Sub)
     End Sub
 

@@ -72,14 +72,20 @@ Public Class UpdateTests
         Dim oldDriver = IO.File.ReadAllBytes(driver)
         Dim offered = IO.Path.GetTempFileName()
         IO.File.WriteAllText(offered, "new driver " & Now.Ticks)
-        Dim site = StartVendorSite("1.0.0", "", offered)
+        Dim site As Process = Nothing
         Try
+            ' With no site the download fails and the driver of before is put back.
+            Dim messages = ClickAndWait(main, "lnkUpdateChromeDriver")
+            Assert.Equal(1, messages.Count)
+            Assert.NotEqual("Chrome Driver Update Successfully.", messages(0))
+            Assert.Equal(oldDriver, IO.File.ReadAllBytes(driver))
+            Assert.Equal(OnUI(Function() Cursors.Default), OnUI(Function() main.Cursor))
+            site = StartVendorSite("1.0.0", "", offered)
             Assert.Equal({"Chrome Driver Update Successfully."}, ClickAndWait(main, "lnkUpdateChromeDriver"))
             Assert.Equal(IO.File.ReadAllBytes(offered), IO.File.ReadAllBytes(driver))
             Assert.Equal(oldDriver, IO.File.ReadAllBytes(old))
         Finally
-            site.Kill()
-            site.WaitForExit()
+            If site IsNot Nothing Then site.Kill() : site.WaitForExit()
             IO.File.Delete(offered)
             IO.File.Delete(driver)
             If hadDriver Then IO.File.Move(old, driver) Else IO.File.Delete(old)

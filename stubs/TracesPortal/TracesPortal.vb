@@ -38,7 +38,7 @@ Module TracesPortal
                     Else
                         page = "<h2>Login</h2><button aria-label=""Enable accessibility"" onclick=""document.getElementById('loginForm').hidden = false"">Enable accessibility</button>" &
                             If(request.HttpMethod = "POST", "<p id=""error"">Invalid User ID or Password</p>", "") &
-                            "<form id=""loginForm"" method=""post"" hidden><input name=""userId"" aria-label=""Enter Your User ID (TAN/PAN)""> " &
+                            "<form id=""loginForm"" method=""post"" hidden><input type=""hidden"" name=""lang"" value=""en""><input name=""userId"" aria-label=""Enter Your User ID (TAN/PAN)""> " &
                             "<input name=""password"" type=""password"" aria-label=""Enter Your Password""> <button id=""login"" type=""submit"">Login</button></form>"
                     End If
                 Case DashboardPath, BulkPath
