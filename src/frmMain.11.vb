@@ -325,12 +325,12 @@ Partial Public Class frmMain
 
                                     Else
                                         If blnTCS = True Then
-                                            int1PerctIntDedToChallan = int1PerctIntChallToPayment
+                                            int1andHalfPerctIntMon = int1andHalfPerctIntMon + int1PerctIntChallToPayment
                                             dblInterest = dblInterest + (int1PerctIntChallToPayment * dblTDSAmt * (0.75 / 100))
                                             dbl1andHalfInterest = int1PerctIntChallToPayment * dblTDSAmt * (0.75 / 100)
                                         Else
 
-                                            int1PerctIntDedToChallan = int1PerctIntChallToPayment
+                                            int1andHalfPerctIntMon = int1andHalfPerctIntMon + int1PerctIntChallToPayment
                                             dblInterest = dblInterest + (int1PerctIntChallToPayment * dblTDSAmt * (0.75 / 100))
                                             dbl1andHalfInterest = int1PerctIntChallToPayment * dblTDSAmt * (0.75 / 100)
 

@@ -451,18 +451,19 @@ L1:
         objIE4.Navigate("https://tin.tin.nsdl.com/oltas/index.html")
 
         ' Waits for the browser to be idle and then fully loaded before touching the page.
-        ' DoEvents keeps the form responsive meanwhile.
-        While objIE4.Busy = True
+        ' DoEvents keeps the form responsive meanwhile. A browser closed by the user fails when
+        ' asked, which ends the wait.
+        While Err.Number = 0 AndAlso objIE4.Busy = True
             System.Windows.Forms.Application.DoEvents()
         End While
 
-        While objIE4.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE
+        While Err.Number = 0 AndAlso objIE4.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE
             System.Windows.Forms.Application.DoEvents()
         End While
 
         objIE4.Document.Forms("form4").elements("submit").click()
 
-        While objIE4.Busy = True
+        While Err.Number = 0 AndAlso objIE4.Busy = True
             System.Windows.Forms.Application.DoEvents()
         End While
 

@@ -42,7 +42,8 @@ Partial Public Class frmMain
         WebBrowser1.Width = My.Computer.Screen.WorkingArea.Width
         WebBrowser1.Height = My.Computer.Screen.WorkingArea.Height
         WebBrowser1.Navigate2("https://www.tdscpc.gov.in/app/ded/panverify.xhtml")
-        While WebBrowser1.Busy = True
+        ' A browser that fails while being asked (closed by the user) ends the wait.
+        While Err.Number = 0 AndAlso WebBrowser1.Busy = True
             Application.DoEvents()
         End While
 
@@ -77,10 +78,12 @@ Partial Public Class frmMain
             End If
         Loop
 
-        While WebBrowser1.Busy = True
+        ' An error met while waiting above is cleared, so that only the browser's own ends the wait.
+        Err.Clear()
+        While Err.Number = 0 AndAlso WebBrowser1.Busy = True
             Application.DoEvents()
         End While
-        While WebBrowser1.readyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE
+        While Err.Number = 0 AndAlso WebBrowser1.readyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE
             Application.DoEvents()
         End While
 

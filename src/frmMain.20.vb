@@ -10,7 +10,8 @@ Partial Public Class frmMain
         Next
     End Sub
 
-    ' Empty PAN masters, for when PANMAster.xml or InvalidPANMaster.xml does not exist yet.
+    ' Empty PAN masters, for when PANMAster.xml or InvalidPANMaster.xml does not exist yet or holds
+    ' no table of that name.
     Private Sub CreateValidPANMAster()
         dsPANMaster = New DataSet
         dtPANMaster = CreatePANMasterTable(dsPANMaster, "PANMaster")

@@ -159,13 +159,10 @@ Partial Public Class frmMain
                     If strForm = "27Q" Then
                         If strDTAACode = "B" Then
                             dblRate = 0
-                        ElseIf dblAmtPay > 10000 And dblAmtPay <= 10000000 Then
-                            dblRate = 31.2
-                            ' From 2019-2020, payees other than companies, firms, trusts and
-                            ' associations of persons pay 31.2 × 110 / 100 above 5000000.
-                            If strFY >= "2019-2020" And dblAmtPay > 5000000 And InStr("CFTA", Mid(strPAN, 4, 1)) = 0 Then
-                                dblRate = 31.2 * 110 / 100
-                            End If
+                        ElseIf dblAmtPay <= 10000 Then
+                            ' 10000 or less, including zero and negative values, is under the
+                            ' threshold: every payee gets 0.
+                            dblRate = 0
                         Else
                             ' Worked example for a company: 31.2 × 105 / 100 = 32.76 above
                             ' 100000000. The next band uses 102.5, giving 31.98.
@@ -213,10 +210,26 @@ Partial Public Class frmMain
 
                                 End If
                             Else
-                                ' This band holds amounts of 10000 or less, including zero and
-                                ' negative values, which are under the threshold: every payee
-                                ' gets 0.
-                                dblRate = 0
+                                ' This band holds amounts above 10000 up to 10000000, which
+                                ' pay 31.2. From 2019-2020, payees other than companies, firms,
+                                ' trusts and associations of persons pay 31.2 × 110 / 100 above
+                                ' 5000000.
+                                If Mid(strPAN, 4, 1) = "C" Then
+                                    dblRate = 31.2
+                                ElseIf strPAN.Substring(3, 1) = "F" Or strPAN.Substring(3, 1) = "T" Or strPAN.Substring(3, 1) = "A" Then
+                                    dblRate = 31.2
+                                Else
+                                    If strFY >= "2019-2020" Then
+                                        If dblAmtPay > 5000000 Then
+                                            dblRate = 31.2 * 110 / 100
+                                        Else
+                                            dblRate = 31.2
+                                        End If
+                                    Else
+                                        dblRate = 31.2
+                                    End If
+
+                                End If
                             End If
 
                         End If
