@@ -237,7 +237,8 @@ Partial Public Class frmMain
 
 
         On Error GoTo L4
-
+        dblTotal234EFees = 0
+        str234ENote = ""
         If chkLateReturnFiling.Checked = True Then
             lblStatus.Text = "Please wait : Processing Late Return Filing Status"
             ' The late-filing check counts once per file, not per deductee.

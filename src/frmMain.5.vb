@@ -163,6 +163,8 @@ Partial Public Class frmMain
         End If
         strReturnDueDate = GetReturnDueDate(strFY, strQuarter, strDeductorType, strTempPenalty, "")
         On Error GoTo ErrLabel
+        dblTotal234EFees = 0
+        str234ENote = ""
         If chkLateReturnFiling.Checked = True Then
             lblStatus.Text = "Please wait : Processing Late Return Filing Status"
             ' Late filing is counted once per file, not per record.
