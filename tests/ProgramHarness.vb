@@ -38,7 +38,7 @@ Public Module ProgramHarness
     End Function
 
     ''' <summary>Closes the registration dialog of a main window's Load. When the Load has finished
-    ''' it shows the dialog once more, not modal (frmMain.10.vb:234-236); a user closes it again.</summary>
+    ''' it shows the dialog once more, not modal (frmMain_Load in frmMain.Load.vb); a user closes it again.</summary>
     Public Sub CloseRegistrationAtStart(registration As VelteNo.frmRegistrationNew)
         Click(registration, "btnClose")
         WaitUntil(Function() OnUI(Function() registration.Visible AndAlso Not registration.Modal))

@@ -30,7 +30,8 @@ Namespace My
             End Get
         End Property
 
-        ' The TRACES portal's address (frmMain.18.vb, frmMain.19.vb): the pages are named below it.
+        ' The TRACES portal's address (frmMain.LoginAndUploadUsingChrome.vb,
+        ' frmMain.LoginWithTabOption.vb): the pages are named below it.
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("https://traces.tdscpc.gov.in")>
         Public ReadOnly Property TracesPortalUrl() As String
