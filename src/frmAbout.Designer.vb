@@ -43,16 +43,16 @@ Partial Class frmAbout
         Me.Label7 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.GroupBox3 = New System.Windows.Forms.GroupBox()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.lnkFacebook = New System.Windows.Forms.LinkLabel()
         Me.Label23 = New System.Windows.Forms.Label()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lnkWebsite = New System.Windows.Forms.LinkLabel()
         Me.Label22 = New System.Windows.Forms.Label()
         Me.Label21 = New System.Windows.Forms.Label()
         Me.Label20 = New System.Windows.Forms.Label()
         Me.Label19 = New System.Windows.Forms.Label()
         Me.Label18 = New System.Windows.Forms.Label()
         Me.btnOk = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnActivationWindow = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
@@ -293,9 +293,9 @@ Partial Class frmAbout
         '
         'GroupBox3
         '
-        Me.GroupBox3.Controls.Add(Me.LinkLabel2)
+        Me.GroupBox3.Controls.Add(Me.lnkFacebook)
         Me.GroupBox3.Controls.Add(Me.Label23)
-        Me.GroupBox3.Controls.Add(Me.LinkLabel1)
+        Me.GroupBox3.Controls.Add(Me.lnkWebsite)
         Me.GroupBox3.Controls.Add(Me.Label22)
         Me.GroupBox3.Controls.Add(Me.Label21)
         Me.GroupBox3.Controls.Add(Me.Label20)
@@ -311,19 +311,19 @@ Partial Class frmAbout
         Me.GroupBox3.TabStop = False
         Me.GroupBox3.Text = "Contact Details"
         '
-        'LinkLabel2
+        'lnkFacebook
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel2.ForeColor = System.Drawing.Color.Blue
-        Me.LinkLabel2.Location = New System.Drawing.Point(192, 97)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(255, 20)
-        Me.LinkLabel2.TabIndex = 9
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "www.facebook.com/vendorpage"
+        Me.lnkFacebook.AutoSize = True
+        Me.lnkFacebook.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkFacebook.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkFacebook.ForeColor = System.Drawing.Color.Blue
+        Me.lnkFacebook.Location = New System.Drawing.Point(192, 97)
+        Me.lnkFacebook.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkFacebook.Name = "lnkFacebook"
+        Me.lnkFacebook.Size = New System.Drawing.Size(255, 20)
+        Me.lnkFacebook.TabIndex = 9
+        Me.lnkFacebook.TabStop = True
+        Me.lnkFacebook.Text = "www.facebook.com/vendorpage"
         '
         'Label23
         '
@@ -336,19 +336,19 @@ Partial Class frmAbout
         Me.Label23.TabIndex = 8
         Me.Label23.Text = "Facebook :"
         '
-        'LinkLabel1
+        'lnkWebsite
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.ForeColor = System.Drawing.Color.Blue
-        Me.LinkLabel1.Location = New System.Drawing.Point(192, 73)
-        Me.LinkLabel1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(134, 20)
-        Me.LinkLabel1.TabIndex = 7
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "www.tdsnotifier.example"
+        Me.lnkWebsite.AutoSize = True
+        Me.lnkWebsite.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkWebsite.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkWebsite.ForeColor = System.Drawing.Color.Blue
+        Me.lnkWebsite.Location = New System.Drawing.Point(192, 73)
+        Me.lnkWebsite.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkWebsite.Name = "lnkWebsite"
+        Me.lnkWebsite.Size = New System.Drawing.Size(134, 20)
+        Me.lnkWebsite.TabIndex = 7
+        Me.lnkWebsite.TabStop = True
+        Me.lnkWebsite.Text = "www.tdsnotifier.example"
         '
         'Label22
         '
@@ -417,17 +417,17 @@ Partial Class frmAbout
         Me.btnOk.Text = "&Ok"
         Me.btnOk.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btnActivationWindow
         '
-        Me.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.Location = New System.Drawing.Point(332, 542)
-        Me.Button1.Margin = New System.Windows.Forms.Padding(4)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(247, 32)
-        Me.Button1.TabIndex = 6
-        Me.Button1.Text = "&Activation Window"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnActivationWindow.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnActivationWindow.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnActivationWindow.Location = New System.Drawing.Point(332, 542)
+        Me.btnActivationWindow.Margin = New System.Windows.Forms.Padding(4)
+        Me.btnActivationWindow.Name = "btnActivationWindow"
+        Me.btnActivationWindow.Size = New System.Drawing.Size(247, 32)
+        Me.btnActivationWindow.TabIndex = 6
+        Me.btnActivationWindow.Text = "&Activation Window"
+        Me.btnActivationWindow.UseVisualStyleBackColor = True
         '
         'frmAbout
         '
@@ -435,7 +435,7 @@ Partial Class frmAbout
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(225, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(759, 630)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnActivationWindow)
         Me.Controls.Add(Me.btnOk)
         Me.Controls.Add(Me.GroupBox3)
         Me.Controls.Add(Me.GroupBox2)
@@ -478,14 +478,14 @@ Partial Class frmAbout
     Friend WithEvents GroupBox3 As GroupBox
     Friend WithEvents Label19 As Label
     Friend WithEvents Label18 As Label
-    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents lnkWebsite As LinkLabel
     Friend WithEvents Label22 As Label
     Friend WithEvents Label21 As Label
     Friend WithEvents Label20 As Label
-    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents lnkFacebook As LinkLabel
     Friend WithEvents Label23 As Label
     Friend WithEvents btnOk As Button
-    Friend WithEvents Button1 As Button
+    Friend WithEvents btnActivationWindow As Button
     Friend WithEvents lblUserID As Label
     Friend WithEvents Label10 As Label
 End Class

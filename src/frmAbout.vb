@@ -1,11 +1,11 @@
 Public Class frmAbout
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+    Private Sub lnkFacebook_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkFacebook.LinkClicked
         ' Any Shell failure is ignored, so a click with no browser at this path does nothing.
         On Error Resume Next
         Shell("C:\Program Files\Internet Explorer\iexplore.exe http://www.facebook.com/vendorpage", AppWinStyle.MaximizedFocus)
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lnkWebsite_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkWebsite.LinkClicked
         On Error Resume Next
         Shell("C:\Program Files\Internet Explorer\iexplore.exe http://www.tdsnotifier.example", AppWinStyle.MaximizedFocus)
     End Sub
@@ -35,7 +35,7 @@ Public Class frmAbout
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub btnActivationWindow_Click(sender As Object, e As EventArgs) Handles btnActivationWindow.Click
         ' ShowDialog blocks, so the next line runs only after the activation window closes.
         frmRegistrationNew.ShowDialog()
         frmRegistrationNew.BringToFront()

@@ -98,7 +98,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lnkSetting_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkSetting.LinkClicked
         grpApplicationSetting.Visible = True
         grpApplicationSetting.BringToFront()
         grpApplicationSetting.Left = 153
@@ -233,7 +233,7 @@ L1:
         Resume L0
 
     End Sub
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub timNewVersionBlink_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timNewVersionBlink.Tick
 
         ' Each tick flips visibility, so the new-version panel blinks until the download link
         ' stops the timer.
@@ -245,7 +245,7 @@ L1:
 
         On Error Resume Next
         Shell("explorer " & strUpdateLink, AppWinStyle.MaximizedFocus)
-        Timer1.Enabled = False
+        timNewVersionBlink.Enabled = False
 
     End Sub
 
@@ -401,7 +401,7 @@ L1:
         grpHelp.Visible = False
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+    Private Sub lnkHowToUse_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkHowToUse.LinkClicked
         grpHelp.Visible = True
         grpHelp.BringToFront()
         grpHelp.Left = 150
@@ -441,7 +441,7 @@ L1:
         End If
     End Sub
 
-    Private Sub LinkLabel3_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel3.LinkClicked
+    Private Sub lnkDownloadChallanFile_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkDownloadChallanFile.LinkClicked
         ' Any failure, including a missing form or button on the page, is ignored silently.
         On Error Resume Next
         On Error Resume Next
@@ -474,7 +474,7 @@ L1:
         Shell("explorer https://products.example/temp/TDS%20Notifier%20Update.pdf", AppWinStyle.MaximizedFocus)
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeductorMaster.Click
+    Private Sub btnDeductorMaster_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeductorMaster.Click
         Dim frmDedMaster As frmDeductorMaster = New frmDeductorMaster
         frmDedMaster.Show()
         frmDedMaster.BringToFront()

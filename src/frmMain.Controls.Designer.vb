@@ -48,12 +48,12 @@ Partial Class frmMain
     Friend WithEvents btnSaveSetting As Button
     Friend WithEvents lblAbout As LinkLabel
     Friend WithEvents picAbout As PictureBox
-    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents lnkSetting As LinkLabel
     Friend WithEvents PictureBox1 As PictureBox
     Friend WithEvents lblAttempt As Label
     Friend WithEvents pnlNewVersion As Panel
     Friend WithEvents lnkDownloadNewVersion As LinkLabel
-    Friend WithEvents Timer1 As Timer
+    Friend WithEvents timNewVersionBlink As Timer
     Friend WithEvents Inet1 As AxInetCtlsObjects.AxInet
     Friend WithEvents btnSummaryReport As Button
     Friend WithEvents btnLateFeeReport As Button

@@ -15,7 +15,7 @@ Partial Class frmMain
         Me.btnImportPANVerificationFile = New System.Windows.Forms.Button()
         Me.btnUploadPANVerificationFile = New System.Windows.Forms.Button()
         Me.btnGenerateBulkPANFile = New System.Windows.Forms.Button()
-        Me.LinkLabel3 = New System.Windows.Forms.LinkLabel()
+        Me.lnkDownloadChallanFile = New System.Windows.Forms.LinkLabel()
         Me.btnBrowseChallanFile = New System.Windows.Forms.Button()
         Me.txtCSIFilePath = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -67,7 +67,7 @@ Partial Class frmMain
         Me.lnkUpdateChromeDriver = New System.Windows.Forms.LinkLabel()
         Me.Label18 = New System.Windows.Forms.Label()
         Me.txtStatus = New System.Windows.Forms.RichTextBox()
-        Me.LinkLabel4 = New System.Windows.Forms.LinkLabel()
+        Me.lnkIESettingForCaptcha = New System.Windows.Forms.LinkLabel()
         Me.lnkClientLogin = New System.Windows.Forms.LinkLabel()
         Me.grpTRACESLogin = New System.Windows.Forms.GroupBox()
         Me.chkUseChrome = New System.Windows.Forms.CheckBox()
@@ -91,11 +91,11 @@ Partial Class frmMain
         Me.radStandalone = New System.Windows.Forms.RadioButton()
         Me.Label10 = New System.Windows.Forms.Label()
         Me.lnkViewChanges = New System.Windows.Forms.LinkLabel()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.lnkHowToUse = New System.Windows.Forms.LinkLabel()
         Me.Inet1 = New AxInetCtlsObjects.AxInet()
         Me.lnkDownloadNewVersion = New System.Windows.Forms.LinkLabel()
         Me.pnlNewVersion = New System.Windows.Forms.Panel()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lnkSetting = New System.Windows.Forms.LinkLabel()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.picAbout = New System.Windows.Forms.PictureBox()
         Me.Label9 = New System.Windows.Forms.Label()
@@ -103,7 +103,7 @@ Partial Class frmMain
         Me.grpHelp = New System.Windows.Forms.GroupBox()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.btnCloseHelp = New System.Windows.Forms.Button()
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.timNewVersionBlink = New System.Windows.Forms.Timer(Me.components)
         Me.bgUpdate = New System.ComponentModel.BackgroundWorker()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Panel1.SuspendLayout()
@@ -164,7 +164,7 @@ Partial Class frmMain
         Me.GroupBox2.Controls.Add(Me.btnImportPANVerificationFile)
         Me.GroupBox2.Controls.Add(Me.btnUploadPANVerificationFile)
         Me.GroupBox2.Controls.Add(Me.btnGenerateBulkPANFile)
-        Me.GroupBox2.Controls.Add(Me.LinkLabel3)
+        Me.GroupBox2.Controls.Add(Me.lnkDownloadChallanFile)
         Me.GroupBox2.Controls.Add(Me.btnBrowseChallanFile)
         Me.GroupBox2.Controls.Add(Me.txtCSIFilePath)
         Me.GroupBox2.Controls.Add(Me.Label2)
@@ -237,20 +237,20 @@ Partial Class frmMain
         "ile.")
         Me.btnGenerateBulkPANFile.UseVisualStyleBackColor = False
         '
-        'LinkLabel3
+        'lnkDownloadChallanFile
         '
-        Me.LinkLabel3.AutoSize = True
-        Me.LinkLabel3.BackColor = System.Drawing.Color.Transparent
-        Me.LinkLabel3.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel3.Location = New System.Drawing.Point(17, 130)
-        Me.LinkLabel3.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel3.Name = "LinkLabel3"
-        Me.LinkLabel3.Size = New System.Drawing.Size(189, 18)
-        Me.LinkLabel3.TabIndex = 14
-        Me.LinkLabel3.TabStop = True
-        Me.LinkLabel3.Text = "Download Challan(CSI) File"
-        Me.LinkLabel3.Visible = False
+        Me.lnkDownloadChallanFile.AutoSize = True
+        Me.lnkDownloadChallanFile.BackColor = System.Drawing.Color.Transparent
+        Me.lnkDownloadChallanFile.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkDownloadChallanFile.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkDownloadChallanFile.Location = New System.Drawing.Point(17, 130)
+        Me.lnkDownloadChallanFile.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkDownloadChallanFile.Name = "lnkDownloadChallanFile"
+        Me.lnkDownloadChallanFile.Size = New System.Drawing.Size(189, 18)
+        Me.lnkDownloadChallanFile.TabIndex = 14
+        Me.lnkDownloadChallanFile.TabStop = True
+        Me.lnkDownloadChallanFile.Text = "Download Challan(CSI) File"
+        Me.lnkDownloadChallanFile.Visible = False
         '
         'btnBrowseChallanFile
         '
@@ -901,17 +901,17 @@ Partial Class frmMain
         Me.Panel2.Controls.Add(Me.lnkUpdateChromeDriver)
         Me.Panel2.Controls.Add(Me.Label18)
         Me.Panel2.Controls.Add(Me.txtStatus)
-        Me.Panel2.Controls.Add(Me.LinkLabel4)
+        Me.Panel2.Controls.Add(Me.lnkIESettingForCaptcha)
         Me.Panel2.Controls.Add(Me.radWithoutTraces)
         Me.Panel2.Controls.Add(Me.lnkClientLogin)
         Me.Panel2.Controls.Add(Me.grpTRACESLogin)
         Me.Panel2.Controls.Add(Me.grpApplicationSetting)
         Me.Panel2.Controls.Add(Me.lnkViewChanges)
-        Me.Panel2.Controls.Add(Me.LinkLabel2)
+        Me.Panel2.Controls.Add(Me.lnkHowToUse)
         Me.Panel2.Controls.Add(Me.Inet1)
         Me.Panel2.Controls.Add(Me.lnkDownloadNewVersion)
         Me.Panel2.Controls.Add(Me.pnlNewVersion)
-        Me.Panel2.Controls.Add(Me.LinkLabel1)
+        Me.Panel2.Controls.Add(Me.lnkSetting)
         Me.Panel2.Controls.Add(Me.PictureBox1)
         Me.Panel2.Controls.Add(Me.picAbout)
         Me.Panel2.Controls.Add(Me.lblAbout)
@@ -962,19 +962,19 @@ Partial Class frmMain
         Me.txtStatus.Text = ""
         Me.txtStatus.Visible = False
         '
-        'LinkLabel4
+        'lnkIESettingForCaptcha
         '
-        Me.LinkLabel4.BackColor = System.Drawing.Color.Transparent
-        Me.LinkLabel4.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel4.Location = New System.Drawing.Point(8, 433)
-        Me.LinkLabel4.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel4.Name = "LinkLabel4"
-        Me.LinkLabel4.Size = New System.Drawing.Size(197, 37)
-        Me.LinkLabel4.TabIndex = 28
-        Me.LinkLabel4.TabStop = True
-        Me.LinkLabel4.Text = "IE Setting for Captcha"
-        Me.LinkLabel4.Visible = False
+        Me.lnkIESettingForCaptcha.BackColor = System.Drawing.Color.Transparent
+        Me.lnkIESettingForCaptcha.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkIESettingForCaptcha.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkIESettingForCaptcha.Location = New System.Drawing.Point(8, 433)
+        Me.lnkIESettingForCaptcha.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkIESettingForCaptcha.Name = "lnkIESettingForCaptcha"
+        Me.lnkIESettingForCaptcha.Size = New System.Drawing.Size(197, 37)
+        Me.lnkIESettingForCaptcha.TabIndex = 28
+        Me.lnkIESettingForCaptcha.TabStop = True
+        Me.lnkIESettingForCaptcha.Text = "IE Setting for Captcha"
+        Me.lnkIESettingForCaptcha.Visible = False
         '
         'lnkClientLogin
         '
@@ -1272,18 +1272,18 @@ Partial Class frmMain
         Me.lnkViewChanges.TabStop = True
         Me.lnkViewChanges.Text = "View Changes in New Version"
         '
-        'LinkLabel2
+        'lnkHowToUse
         '
-        Me.LinkLabel2.BackColor = System.Drawing.Color.Transparent
-        Me.LinkLabel2.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel2.Location = New System.Drawing.Point(4, 25)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(197, 22)
-        Me.LinkLabel2.TabIndex = 22
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "How to Use ?"
+        Me.lnkHowToUse.BackColor = System.Drawing.Color.Transparent
+        Me.lnkHowToUse.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkHowToUse.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkHowToUse.Location = New System.Drawing.Point(4, 25)
+        Me.lnkHowToUse.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkHowToUse.Name = "lnkHowToUse"
+        Me.lnkHowToUse.Size = New System.Drawing.Size(197, 22)
+        Me.lnkHowToUse.TabIndex = 22
+        Me.lnkHowToUse.TabStop = True
+        Me.lnkHowToUse.Text = "How to Use ?"
         '
         'Inet1
         '
@@ -1320,18 +1320,18 @@ Partial Class frmMain
         Me.pnlNewVersion.TabIndex = 19
         Me.pnlNewVersion.Visible = False
         '
-        'LinkLabel1
+        'lnkSetting
         '
-        Me.LinkLabel1.BackColor = System.Drawing.Color.Transparent
-        Me.LinkLabel1.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(48, 70)
-        Me.LinkLabel1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(153, 22)
-        Me.LinkLabel1.TabIndex = 18
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Setting (F6)"
+        Me.lnkSetting.BackColor = System.Drawing.Color.Transparent
+        Me.lnkSetting.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkSetting.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkSetting.Location = New System.Drawing.Point(48, 70)
+        Me.lnkSetting.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkSetting.Name = "lnkSetting"
+        Me.lnkSetting.Size = New System.Drawing.Size(153, 22)
+        Me.lnkSetting.TabIndex = 18
+        Me.lnkSetting.TabStop = True
+        Me.lnkSetting.Text = "Setting (F6)"
         '
         'PictureBox1
         '
@@ -1415,9 +1415,9 @@ Partial Class frmMain
         Me.btnCloseHelp.Text = "&Close"
         Me.btnCloseHelp.UseVisualStyleBackColor = True
         '
-        'Timer1
+        'timNewVersionBlink
         '
-        Me.Timer1.Interval = 600
+        Me.timNewVersionBlink.Interval = 600
         '
         'ToolTip1
         '

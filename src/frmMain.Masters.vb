@@ -12,12 +12,12 @@ Partial Public Class frmMain
 
     ' Empty PAN masters, for when PANMAster.xml or InvalidPANMaster.xml does not exist yet or holds
     ' no table of that name.
-    Private Sub CreateValidPANMAster()
+    Private Sub CreateValidPANMaster()
         dsPANMaster = New DataSet
         dtPANMaster = CreatePANMasterTable(dsPANMaster, "PANMaster")
     End Sub
 
-    Private Sub CreateInvalidValidPANMAster()
+    Private Sub CreateInvalidPANMaster()
         dsInvalidPANMaster = New DataSet
         dtInvalidPANMaster = CreatePANMasterTable(dsInvalidPANMaster, "InvalidPANMaster")
     End Sub

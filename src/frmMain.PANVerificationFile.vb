@@ -14,7 +14,7 @@ Imports OpenQA.Selenium.Firefox
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub LinkLabel4_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel4.LinkClicked
+    Private Sub lnkIESettingForCaptcha_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkIESettingForCaptcha.LinkClicked
         Try
             ' IESettingForCaptcha shows its own error and passes it on, so the success message
             ' shows only when the setting was made.
@@ -64,7 +64,7 @@ Partial Public Class frmMain
                 dtPANMaster = New DataTable
                 dsPANMaster.ReadXml(strFileName)
                 dtPANMaster = dsPANMaster.Tables("PANMAster")
-                If IsNothing(dtPANMaster) Then CreateValidPANMAster()
+                If IsNothing(dtPANMaster) Then CreateValidPANMaster()
                 Dim dc As New DataColumn("Status")
                 If Not IsNothing(dtPANMaster) And Not dtPANMaster.Columns.Contains("Status") Then
                     dtPANMaster.Columns.Add(dc)
@@ -75,7 +75,7 @@ Partial Public Class frmMain
                 End If
 
             Else
-                CreateValidPANMAster()
+                CreateValidPANMaster()
             End If
 
             Me.Cursor = Cursors.WaitCursor
@@ -381,7 +381,7 @@ Partial Public Class frmMain
                     dtPANMaster = New DataTable
                     dsPANMaster.ReadXml(strFileName)
                     dtPANMaster = dsPANMaster.Tables("PANMAster")
-                    If IsNothing(dtPANMaster) Then CreateValidPANMAster()
+                    If IsNothing(dtPANMaster) Then CreateValidPANMaster()
                     Dim dc As New DataColumn("Status")
                     If Not IsNothing(dtPANMaster) And Not dtPANMaster.Columns.Contains("Status") Then
                         dtPANMaster.Columns.Add(dc)
@@ -392,7 +392,7 @@ Partial Public Class frmMain
                     End If
 
                 Else
-                    CreateValidPANMAster()
+                    CreateValidPANMaster()
                 End If
 
                 If Dir(Application.StartupPath & "\InvalidPANMaster.xml", FileAttribute.Normal) <> "" Then
@@ -401,7 +401,7 @@ Partial Public Class frmMain
                     dtInvalidPANMaster = New DataTable
                     dsInvalidPANMaster.ReadXml(strFileName)
                     dtInvalidPANMaster = dsInvalidPANMaster.Tables("InvalidPANMaster")
-                    If IsNothing(dtInvalidPANMaster) Then CreateInvalidValidPANMAster()
+                    If IsNothing(dtInvalidPANMaster) Then CreateInvalidPANMaster()
                     Dim dc As New DataColumn("Status")
                     If Not IsNothing(dtInvalidPANMaster) And Not dtInvalidPANMaster.Columns.Contains("Status") Then
                         dtInvalidPANMaster.Columns.Add(dc)
@@ -412,7 +412,7 @@ Partial Public Class frmMain
                     End If
 
                 Else
-                    CreateInvalidValidPANMAster()
+                    CreateInvalidPANMaster()
                 End If
                 ' A Status of INVALID, or any status containing INOPERATIVE, counts as invalid.
                 ' "VALID AND OPERATIVE" does not contain INOPERATIVE and stays valid. Status is

@@ -27,7 +27,7 @@ Partial Public Class frmMain
             dsPANMaster.ReadXml(fileFull)
             ' If the XML holds no table with this name, an empty master is made instead.
             dtPANMaster = dsPANMaster.Tables("PANMaster")
-            If IsNothing(dtPANMaster) Then CreateValidPANMAster()
+            If IsNothing(dtPANMaster) Then CreateValidPANMaster()
             ' Create new column and add it to the DataTable.
             Dim col As DataColumn
             col = New DataColumn("Status")
@@ -43,7 +43,7 @@ Partial Public Class frmMain
             End If
         Else
             'Createing Empty PAN Master
-            CreateValidPANMAster()
+            CreateValidPANMaster()
         End If
 
         If Dir$(Application.StartupPath & "\InvalidPANMaster.xml") <> "" Then
@@ -52,7 +52,7 @@ Partial Public Class frmMain
             dtInvalidPANMaster = New DataTable
             dsInvalidPANMaster.ReadXml(fileFull)
             dtInvalidPANMaster = dsInvalidPANMaster.Tables("InvalidPANMaster")
-            If IsNothing(dtInvalidPANMaster) Then CreateInvalidValidPANMAster()
+            If IsNothing(dtInvalidPANMaster) Then CreateInvalidPANMaster()
             ' Create new column and add it to the DataTable.
             Dim col As DataColumn
             col = New DataColumn("Status")
@@ -68,7 +68,7 @@ Partial Public Class frmMain
             End If
         Else
             'Createing Empty PAN Master
-            CreateInvalidValidPANMAster()
+            CreateInvalidPANMaster()
         End If
 
         'Search text file 

@@ -71,7 +71,7 @@ Partial Public Class frmMain
             dtPANMaster = New DataTable
             dsPANMaster.ReadXml(xmlPath)
             dtPANMaster = dsPANMaster.Tables("PANMAster")
-            If IsNothing(dtPANMaster) Then CreateValidPANMAster()
+            If IsNothing(dtPANMaster) Then CreateValidPANMaster()
             Dim ColStatus As New DataColumn("Status")
             If Not IsNothing(dtPANMaster) And Not dtPANMaster.Columns.Contains("Status") Then
                 dtPANMaster.Columns.Add(ColStatus)
@@ -84,7 +84,7 @@ Partial Public Class frmMain
         Else
             ' Later steps read dtPANMaster and write dsPANMaster.Tables("PANMaster"), so this
             ' branch must leave both in place.
-            CreateValidPANMAster()
+            CreateValidPANMaster()
         End If
 
         Me.Cursor = Cursors.WaitCursor

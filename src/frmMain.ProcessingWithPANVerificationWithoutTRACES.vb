@@ -26,9 +26,9 @@ Partial Public Class frmMain
         If Dir(Application.StartupPath & "\PANMAster.xml") <> "" Then
             ' dtPANMaster must exist before the loops, which query it for every deductee.
             Dim file As String = Application.StartupPath & "\PANMAster.xml" : dsPANMaster = New DataSet : dtPANMaster = New DataTable : dsPANMaster.ReadXml(file) : dtPANMaster = dsPANMaster.Tables("PANMAster")
-            If IsNothing(dtPANMaster) Then CreateValidPANMAster()
+            If IsNothing(dtPANMaster) Then CreateValidPANMaster()
         Else
-            CreateValidPANMAster()
+            CreateValidPANMaster()
         End If
         ' End PANMaster table
         Me.Cursor = Cursors.WaitCursor

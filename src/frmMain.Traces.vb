@@ -347,7 +347,7 @@ err_LoginTOTraces:
 
     Private Sub bgUpdate_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgUpdate.RunWorkerCompleted
         If blnNewVersion Then
-            Timer1.Enabled = True
+            timNewVersionBlink.Enabled = True
             pnlNewVersion.Visible = True
             lnkDownloadNewVersion.Visible = True
         End If

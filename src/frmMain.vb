@@ -48,13 +48,13 @@ Partial Public Class frmMain
     Friend WithEvents btnPANReport As System.Windows.Forms.Button
     Friend WithEvents grpHelp As System.Windows.Forms.GroupBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkHowToUse As System.Windows.Forms.LinkLabel
     Friend WithEvents btnCloseHelp As System.Windows.Forms.Button
     Friend WithEvents btnBrowseChallanFile As System.Windows.Forms.Button
     Friend WithEvents txtCSIFilePath As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents lblVersion As System.Windows.Forms.Label
-    Friend WithEvents LinkLabel3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkDownloadChallanFile As System.Windows.Forms.LinkLabel
     Friend WithEvents lnkViewChanges As System.Windows.Forms.LinkLabel
     Friend WithEvents btnDeductorMaster As System.Windows.Forms.Button
     Friend WithEvents grpTRACESLogin As System.Windows.Forms.GroupBox
@@ -77,7 +77,7 @@ Partial Public Class frmMain
     Friend WithEvents ToolTip1 As ToolTip
     Friend WithEvents lnkClientLogin As LinkLabel
     Friend WithEvents lnkUpdateChromeDriver As LinkLabel
-    Friend WithEvents LinkLabel4 As LinkLabel
+    Friend WithEvents lnkIESettingForCaptcha As LinkLabel
     Friend WithEvents chkRecheckAlreadyVerifiedPAN As CheckBox
     Friend WithEvents txtStatus As RichTextBox
     Friend WithEvents Label18 As Label

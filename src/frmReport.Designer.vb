@@ -106,11 +106,11 @@ Partial Class frmReport
         Me.sprPANError = New FarPoint.Win.Spread.FpSpread()
         Me.sprPANError_Sheet1 = New FarPoint.Win.Spread.SheetView()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.LinkLabel3 = New System.Windows.Forms.LinkLabel()
-        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.lnkReductionInTDSTCSRates = New System.Windows.Forms.LinkLabel()
+        Me.lnkNotification35Of2020 = New System.Windows.Forms.LinkLabel()
         Me.lnkOrdinanceCovid19 = New System.Windows.Forms.LinkLabel()
         Me.radLateFees = New System.Windows.Forms.RadioButton()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
+        Me.lnkRule119A = New System.Windows.Forms.LinkLabel()
         Me.lblDueDateNotification = New System.Windows.Forms.LinkLabel()
         Me.btnClose = New System.Windows.Forms.Button()
         Me.btnExportToExcel = New System.Windows.Forms.Button()
@@ -296,11 +296,11 @@ Partial Class frmReport
         Me.Panel1.BackColor = System.Drawing.Color.FromArgb(CType(CType(195, Byte), Integer), CType(CType(225, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.Panel1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Panel1.Controls.Add(Me.LinkLabel3)
-        Me.Panel1.Controls.Add(Me.LinkLabel2)
+        Me.Panel1.Controls.Add(Me.lnkReductionInTDSTCSRates)
+        Me.Panel1.Controls.Add(Me.lnkNotification35Of2020)
         Me.Panel1.Controls.Add(Me.lnkOrdinanceCovid19)
         Me.Panel1.Controls.Add(Me.radLateFees)
-        Me.Panel1.Controls.Add(Me.LinkLabel1)
+        Me.Panel1.Controls.Add(Me.lnkRule119A)
         Me.Panel1.Controls.Add(Me.lblDueDateNotification)
         Me.Panel1.Controls.Add(Me.btnClose)
         Me.Panel1.Controls.Add(Me.btnExportToExcel)
@@ -317,33 +317,33 @@ Partial Class frmReport
         Me.Panel1.Size = New System.Drawing.Size(1355, 83)
         Me.Panel1.TabIndex = 1
         '
-        'LinkLabel3
+        'lnkReductionInTDSTCSRates
         '
-        Me.LinkLabel3.AutoSize = True
-        Me.LinkLabel3.BackColor = System.Drawing.Color.Transparent
-        Me.LinkLabel3.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel3.Location = New System.Drawing.Point(792, 31)
-        Me.LinkLabel3.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel3.Name = "LinkLabel3"
-        Me.LinkLabel3.Size = New System.Drawing.Size(325, 18)
-        Me.LinkLabel3.TabIndex = 16
-        Me.LinkLabel3.TabStop = True
-        Me.LinkLabel3.Text = "Reduction-in-TDS-TCS-Rates-dated-14-05-2020"
+        Me.lnkReductionInTDSTCSRates.AutoSize = True
+        Me.lnkReductionInTDSTCSRates.BackColor = System.Drawing.Color.Transparent
+        Me.lnkReductionInTDSTCSRates.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkReductionInTDSTCSRates.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkReductionInTDSTCSRates.Location = New System.Drawing.Point(792, 31)
+        Me.lnkReductionInTDSTCSRates.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkReductionInTDSTCSRates.Name = "lnkReductionInTDSTCSRates"
+        Me.lnkReductionInTDSTCSRates.Size = New System.Drawing.Size(325, 18)
+        Me.lnkReductionInTDSTCSRates.TabIndex = 16
+        Me.lnkReductionInTDSTCSRates.TabStop = True
+        Me.lnkReductionInTDSTCSRates.Text = "Reduction-in-TDS-TCS-Rates-dated-14-05-2020"
         '
-        'LinkLabel2
+        'lnkNotification35Of2020
         '
-        Me.LinkLabel2.AutoSize = True
-        Me.LinkLabel2.BackColor = System.Drawing.Color.Transparent
-        Me.LinkLabel2.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel2.Location = New System.Drawing.Point(411, 31)
-        Me.LinkLabel2.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel2.Name = "LinkLabel2"
-        Me.LinkLabel2.Size = New System.Drawing.Size(283, 18)
-        Me.LinkLabel2.TabIndex = 15
-        Me.LinkLabel2.TabStop = True
-        Me.LinkLabel2.Text = "Due Date Extension Notification (35/2020)"
+        Me.lnkNotification35Of2020.AutoSize = True
+        Me.lnkNotification35Of2020.BackColor = System.Drawing.Color.Transparent
+        Me.lnkNotification35Of2020.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkNotification35Of2020.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkNotification35Of2020.Location = New System.Drawing.Point(411, 31)
+        Me.lnkNotification35Of2020.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkNotification35Of2020.Name = "lnkNotification35Of2020"
+        Me.lnkNotification35Of2020.Size = New System.Drawing.Size(283, 18)
+        Me.lnkNotification35Of2020.TabIndex = 15
+        Me.lnkNotification35Of2020.TabStop = True
+        Me.lnkNotification35Of2020.Text = "Due Date Extension Notification (35/2020)"
         '
         'lnkOrdinanceCovid19
         '
@@ -375,19 +375,19 @@ Partial Class frmReport
         Me.radLateFees.TextAlign = System.Drawing.ContentAlignment.TopLeft
         Me.radLateFees.UseVisualStyleBackColor = False
         '
-        'LinkLabel1
+        'lnkRule119A
         '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.BackColor = System.Drawing.Color.Transparent
-        Me.LinkLabel1.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.LinkLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.LinkLabel1.Location = New System.Drawing.Point(583, 2)
-        Me.LinkLabel1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(249, 18)
-        Me.LinkLabel1.TabIndex = 10
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "Interest Calculation as per Rule 119A"
+        Me.lnkRule119A.AutoSize = True
+        Me.lnkRule119A.BackColor = System.Drawing.Color.Transparent
+        Me.lnkRule119A.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lnkRule119A.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lnkRule119A.Location = New System.Drawing.Point(583, 2)
+        Me.lnkRule119A.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
+        Me.lnkRule119A.Name = "lnkRule119A"
+        Me.lnkRule119A.Size = New System.Drawing.Size(249, 18)
+        Me.lnkRule119A.TabIndex = 10
+        Me.lnkRule119A.TabStop = True
+        Me.lnkRule119A.Text = "Interest Calculation as per Rule 119A"
         '
         'lblDueDateNotification
         '
@@ -1589,7 +1589,7 @@ Partial Class frmReport
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents btnExportToExcel As System.Windows.Forms.Button
     Friend WithEvents btnPreview As System.Windows.Forms.Button
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkRule119A As System.Windows.Forms.LinkLabel
     Friend WithEvents lblDueDateNotification As System.Windows.Forms.LinkLabel
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents sprShortDeductionSalary As FarPoint.Win.Spread.FpSpread
@@ -1605,8 +1605,8 @@ Partial Class frmReport
     Friend WithEvents lnkChallanMatchingStatus As System.Windows.Forms.LinkLabel
     Friend WithEvents lnkOrdinanceCovid19 As System.Windows.Forms.LinkLabel
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents LinkLabel2 As System.Windows.Forms.LinkLabel
-    Friend WithEvents LinkLabel3 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkNotification35Of2020 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkReductionInTDSTCSRates As System.Windows.Forms.LinkLabel
     Friend WithEvents Label14 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label

@@ -178,7 +178,7 @@ L1:
         System.Diagnostics.Process.Start("http://products.example/Temp/TDS Payment Due Date Notification.pdf")
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+    Private Sub lnkRule119A_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkRule119A.LinkClicked
         On Error Resume Next
         System.Diagnostics.Process.Start("http://www.incometaxindia.gov.in/publications/2_TDS_On_Salaries/Chapter08.asp")
     End Sub
@@ -235,12 +235,12 @@ L1:
         Process.Start("https://www.incometaxindia.gov.in/Documents/THE-TAXATION-AND-OTHER-LAWS-RELAXATION-OFCERTAIN-PROVISIONS-ORDINANCE-2020.pdf")
     End Sub
 
-    Private Sub LinkLabel2_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
+    Private Sub lnkNotification35Of2020_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkNotification35Of2020.LinkClicked
         On Error Resume Next
         Process.Start("https://www.incometaxindia.gov.in/communications/notification/notification_35_2020.pdf")
     End Sub
 
-    Private Sub LinkLabel3_LinkClicked_1(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel3.LinkClicked
+    Private Sub lnkReductionInTDSTCSRates_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkReductionInTDSTCSRates.LinkClicked
         On Error Resume Next
         Process.Start("https://www.incometaxindia.gov.in/Lists/Press%20Releases/Attachments/834/Press-Release-Reduction-in-TDS-TCS-Rates-dated-14-05-2020.pdf")
     End Sub

@@ -9,7 +9,7 @@ Public Class LicenceTests
     ''' then its Activation Window button.</summary>
     Friend Shared Function OpenRegistration(main As VelteNo.frmMain) As VelteNo.frmRegistrationNew
         Click(main, "lblAbout")
-        Click(WaitForForm(Of VelteNo.frmAbout)(), "Button1")
+        Click(WaitForForm(Of VelteNo.frmAbout)(), "btnActivationWindow")
         Dim registration = WaitForForm(Of VelteNo.frmRegistrationNew)()
         Assert.True(OnUI(Function() registration.Modal))
         Return registration

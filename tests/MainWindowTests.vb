@@ -106,7 +106,7 @@ Public Class MainWindowTests
         PressKey(main, Keys.F12)
         Dim about = WaitForForm(Of VelteNo.frmAbout)()
         Assert.Equal({GetType(VelteNo.frmMain).Assembly.GetName().Version.ToString(), "Demo Version"}, OnUI(Function() {about.lblProgramVersion.Text, about.lblLicenseUpto.Text}))
-        Click(about, "Button1")
+        Click(about, "btnActivationWindow")
         Dim registration = WaitForForm(Of VelteNo.frmRegistrationNew)()
         Assert.True(OnUI(Function() registration.Modal))
         Assert.Equal("Demo", OnUI(Function() registration.txtLicenseStatus.Text))
@@ -117,7 +117,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub HelpShowPasswordAndTheOptionBoxes()
         Dim main = StartProgram()
-        Click(main, "LinkLabel2")
+        Click(main, "lnkHowToUse")
         WaitUntil(Function() OnUI(Function() main.grpHelp.Visible))
         ClickAndWait(main, "btnCloseHelp")
         Assert.False(OnUI(Function() main.grpHelp.Visible))

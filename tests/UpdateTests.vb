@@ -37,16 +37,16 @@ Public Class UpdateTests
         Dim message = RunUpdateCheck(main, own(0) & "." & own(1) & "." & (Val(own(3)) + 1), "A newer version is out.")
         Try
             Assert.Equal("A newer version is out.", message)
-            Assert.True(OnUI(Function() main.Timer1.Enabled AndAlso main.lnkDownloadNewVersion.Visible))
+            Assert.True(OnUI(Function() main.timNewVersionBlink.Enabled AndAlso main.lnkDownloadNewVersion.Visible))
             WaitUntil(Function() OnUI(Function() main.pnlNewVersion.Visible), 5)
             WaitUntil(Function() Not OnUI(Function() main.pnlNewVersion.Visible), 5)
             Assert.Equal(own(0) & "." & own(1) & ".0." & (Val(own(3)) + 1), IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "AutoUpdate.txt")))
             ClickAndWait(main, "lnkDownloadNewVersion")
-            Assert.False(OnUI(Function() main.Timer1.Enabled))
+            Assert.False(OnUI(Function() main.timNewVersionBlink.Enabled))
         Finally
             VelteNo.TPDNF.blnNewVersion = False
             OnUI(Sub()
-                     main.Timer1.Enabled = False
+                     main.timNewVersionBlink.Enabled = False
                      main.pnlNewVersion.Visible = False
                      main.lnkDownloadNewVersion.Visible = False
                  End Sub)
@@ -59,7 +59,7 @@ Public Class UpdateTests
         Dim own = OwnVersion(main)
         IO.File.Delete(IO.Path.Combine(Application.StartupPath, "AutoUpdate.txt"))
         Assert.Null(RunUpdateCheck(main, own(0) & "." & own(1) & "." & Val(own(3)), ""))
-        Assert.False(OnUI(Function() main.Timer1.Enabled OrElse main.pnlNewVersion.Visible OrElse main.lnkDownloadNewVersion.Visible))
+        Assert.False(OnUI(Function() main.timNewVersionBlink.Enabled OrElse main.pnlNewVersion.Visible OrElse main.lnkDownloadNewVersion.Visible))
         Assert.False(IO.File.Exists(IO.Path.Combine(Application.StartupPath, "AutoUpdate.txt")))
     End Sub
 
