@@ -209,15 +209,12 @@ L1:
     End Function
 
     Public Shared Function ExecuteQueryTDS(ByVal queryName As String) As Integer
-        Dim recordsAffected As Integer
-
         On Error GoTo L0
 
         CheckDatabaseConnection()
         Dim cmdData As New SqlCommand(queryName, TPDNF.cnTPTDS)
         cmdData.CommandType = CommandType.Text
-        recordsAffected = cmdData.ExecuteNonQuery()
-        Return recordsAffected
+        Return cmdData.ExecuteNonQuery()
 L0:
         MsgBox("Error : DataGateway - ExecuteQueryTDS :- " & vbCrLf & Err.Description)
 

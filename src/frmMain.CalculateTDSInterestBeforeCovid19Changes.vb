@@ -124,7 +124,7 @@ Partial Public Class frmMain
                     End If
                     strDueYear = CStr(Year(dtActualDueDateforPayment))
 
-                    strDueDateforPayment = CStr(dtActualDueDateforPayment.ToString("dd/MM/yyyy"))
+                    strDueDateforPayment = dtActualDueDateforPayment.ToString("dd/MM/yyyy")
 
                     intChallanMonth = Month(dtChallanDate)
                     intChallanDay = DatePart(DateInterval.Day, dtChallanDate)
@@ -337,7 +337,7 @@ Partial Public Class frmMain
                     intPaymentMonth = Month(dtPaymentDate)
                     intDueMonth = Month(dtActualDueDateforPayment)
 
-                    strDueDateforPayment = CStr(dtActualDueDateforPayment.ToString("dd/MM/yyyy"))
+                    strDueDateforPayment = dtActualDueDateforPayment.ToString("dd/MM/yyyy")
                     strDueYear = CStr(Year(dtActualDueDateforPayment))
                     'When deduction month is previous to due date month for payment
 
@@ -490,7 +490,7 @@ Partial Public Class frmMain
                     End If
                 End If
             Else
-                strDueDateforPayment = CStr(dtActualDueDateforPayment.ToString("dd/MM/yyyy"))
+                strDueDateforPayment = dtActualDueDateforPayment.ToString("dd/MM/yyyy")
                 dblInterest = 0
                 Exit Sub
             End If
@@ -514,7 +514,7 @@ Partial Public Class frmMain
                         dtActualDueDateforPayment = DateAdd(DateInterval.Month, 2, dtDeductionDate)
                         'When deduction month is March and financial year is 2009-2010 then month should be taken 2 for the deduction of 30/04/2010
                     End If
-                    strDueDateforPayment = CStr(dtActualDueDateforPayment.ToString("dd/MM/yyyy"))
+                    strDueDateforPayment = dtActualDueDateforPayment.ToString("dd/MM/yyyy")
                     strDueYear = CStr(Year(dtActualDueDateforPayment))
 
                     intChallanMonth = Month(dtChallanDate)
@@ -541,7 +541,7 @@ Partial Public Class frmMain
                         dtActualDueDateforPayment = DateValue("07" & "/" & CStr(Month(DateAdd(DateInterval.Month, 1, dtDeductionDate))) & "/" & CStr(Year(DateAdd(DateInterval.Month, 1, dtDeductionDate))))
                     End If
                     strDueYear = CStr(Year(dtActualDueDateforPayment))
-                    strDueDateforPayment = CStr(dtActualDueDateforPayment.ToString("dd/MM/yyyy"))
+                    strDueDateforPayment = dtActualDueDateforPayment.ToString("dd/MM/yyyy")
                     intChallanDay = DatePart(DateInterval.Day, dtChallanDate)
                     If dtChallanDate > dtActualDueDateforPayment Then
                         ' A challan day later than the deduction day counts one more month.
@@ -565,7 +565,7 @@ Partial Public Class frmMain
                     End If
                 End If
             Else
-                strDueDateforPayment = CStr(dtActualDueDateforPayment.ToString("dd/MM/yyyy"))
+                strDueDateforPayment = dtActualDueDateforPayment.ToString("dd/MM/yyyy")
                 dblInterest = 0
                 Exit Sub
             End If

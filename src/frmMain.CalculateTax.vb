@@ -269,11 +269,11 @@ errHandler:
             ' top.
             Case Is >= "2017-2018"
                 db_highest_limitAmt = 1000000 'more than 10 lakh
-                dbRate_highest_Limit = Convert.ToDouble(0.3)
+                dbRate_highest_Limit = 0.3
                 db_3rd_limitAmt = 500000
-                dbRate_2nd_Limit = Convert.ToDouble(0.2)
+                dbRate_2nd_Limit = 0.2
                 db_2nd_limtAmt = 250000
-                dbRate_3rd_lmt = Convert.ToDouble(0.05)
+                dbRate_3rd_lmt = 0.05
                 ' The category only moves the exemption limit. Any code other than "W", "S" or "O"
                 ' keeps the defaults set just above.
                 Select Case strCategory
@@ -290,11 +290,11 @@ errHandler:
                 End Select
             Case Is >= "2016-2017"
                 db_highest_limitAmt = 1000000 'more than 10 lakh
-                dbRate_highest_Limit = Convert.ToDouble(0.3)
+                dbRate_highest_Limit = 0.3
                 db_3rd_limitAmt = 500000
-                dbRate_2nd_Limit = Convert.ToDouble(0.2)
+                dbRate_2nd_Limit = 0.2
                 db_2nd_limtAmt = 250000
-                dbRate_3rd_lmt = Convert.ToDouble(0.1)
+                dbRate_3rd_lmt = 0.1
                 Select Case strCategory
                     Case "W"
                         db_2nd_limtAmt = 250000  '2,50,000
@@ -307,11 +307,11 @@ errHandler:
                 End Select
             Case Is >= "2015-2016"
                 db_highest_limitAmt = 1000000 'more than 10 lakh
-                dbRate_highest_Limit = Convert.ToDouble(0.3)
+                dbRate_highest_Limit = 0.3
                 db_3rd_limitAmt = 500000
-                dbRate_2nd_Limit = Convert.ToDouble(0.2)
+                dbRate_2nd_Limit = 0.2
                 db_2nd_limtAmt = 250000
-                dbRate_3rd_lmt = Convert.ToDouble(0.1)
+                dbRate_3rd_lmt = 0.1
                 Select Case strCategory
                     Case "W"
                         db_2nd_limtAmt = 250000  '2,50,000
@@ -324,11 +324,11 @@ errHandler:
                 End Select
             Case Is >= "2014-2015"
                 db_highest_limitAmt = 1000000 'more than 10 lakh
-                dbRate_highest_Limit = Convert.ToDouble(0.3)
+                dbRate_highest_Limit = 0.3
                 db_3rd_limitAmt = 500000
-                dbRate_2nd_Limit = Convert.ToDouble(0.2)
+                dbRate_2nd_Limit = 0.2
                 db_2nd_limtAmt = 250000
-                dbRate_3rd_lmt = Convert.ToDouble(0.1)
+                dbRate_3rd_lmt = 0.1
                 Select Case strCategory
                     Case "W"
                         db_2nd_limtAmt = 250000  '2,50,000
@@ -341,11 +341,11 @@ errHandler:
                 End Select
             Case Is >= "2012-2013"
                 db_highest_limitAmt = 1000000 'more than 10 lakh
-                dbRate_highest_Limit = Convert.ToDouble(0.3)
+                dbRate_highest_Limit = 0.3
                 db_3rd_limitAmt = 500000
-                dbRate_2nd_Limit = Convert.ToDouble(0.2)
+                dbRate_2nd_Limit = 0.2
                 db_2nd_limtAmt = 200000
-                dbRate_3rd_lmt = Convert.ToDouble(0.1)
+                dbRate_3rd_lmt = 0.1
                 Select Case strCategory
                     Case "W"
                         db_2nd_limtAmt = 200000 ' 2,00,000
